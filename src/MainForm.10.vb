@@ -20,7 +20,7 @@ Partial Public Class MainForm
 
 
     Private Function RpWdObj _
-                    (ByVal strs As String() _
+                    (ByVal ParamArray strs As String() _
                     ) As Boolean
 
         Dim serialNumber As String = strs(0)

@@ -102,8 +102,6 @@ Partial Public Class MainForm
     Friend Property NumOfFigs4MultiFigCap As Integer
     Friend Property InlineShapes4MultiFigCap As Word.InlineShape()
 
-    Friend Property FigCapSharing As Boolean
-
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
         If m.Msg = WM_HOTKEY Then
@@ -531,7 +529,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Function CppWdObj(ByVal strs As String()) As Boolean
+    Private Function CppWdObj(ByVal ParamArray strs As String()) As Boolean
         Dim retVal As Boolean
         Dim strSerialNum As String = strs(0)
         Dim strWordTWpsF As String = strs(1)

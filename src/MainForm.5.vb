@@ -11,7 +11,7 @@ Partial Public Class MainForm
     Inherits Form
 
 
-    Private Function CpWdObj(ByVal strs() As String) As Boolean
+    Private Function CpWdObj(ByVal ParamArray strs() As String) As Boolean
 
         Dim serialNum As String = strs(0)
         Dim snType As String = strs(1)

@@ -30,7 +30,6 @@ Partial Public Class MainForm
 #End Region ' Variables
 
 #Region "Constants"
-    Public Const WM_PAINT As Integer = 15
 #End Region ' Constants
 
 #Region "GetThesisTemplateSetups"

@@ -1,4 +1,4 @@
-#Region "Imports statements"
+﻿#Region "Imports statements"
 Imports Microsoft.Office.Core
 Imports System.Security.Cryptography
 Imports System.Text
@@ -70,7 +70,7 @@ Partial Public Class MainForm
     ''' handlers from the old object and attaches them to the new one. Setting it to Nothing stops
     ''' the events.
     ''' </summary>
-    Private WithEvents wdObj As Microsoft.Office.Interop.Word.Application
+    Private WithEvents _wdObj As Microsoft.Office.Interop.Word.Application
     Private fgHwndB4PopUp As IntPtr
 #End Region
 
@@ -96,12 +96,8 @@ Partial Public Class MainForm
     Private isMouseDown, bDrawerOpen, bPicFileNotFound As Boolean
     Friend bReturnLoc As Boolean
     Friend scaleDpi As Single
-    Private locBtnQuickCaption, locBtnFigCaption, locBtnTabCaption, locBtnEquCaption,
-        locBtnSetUp, locBtnRecordRef, locBtnInsertRef, locBtnEditRefs,
-        locBtnRecordLoc, locBtnReturnLoc As Point
-    Private sizeBtnQuickCaption, sizeBtnFigCaption, sizeBtnTabCaption, sizeBtnEquCaption,
-        sizeBtnSetUp, sizeBtnRecordRef, sizeBtnInsertRef, sizeBtnEditRefs, sizeBtnRecordLoc,
-        sizeBtnReturnLoc As Size
+    Private locBtnQuickCaption As Point
+    Private sizeBtnQuickCaption As Size
 #End Region
 
 #Region "Updater-related variables defined"
@@ -232,10 +228,7 @@ Partial Public Class MainForm
     Dim _TrailingChar, _TrailingChar4CapLbl As String
     Dim _FormatSettings As Integer
     Dim _Miscellaneous As String
-    Dim _RefStyleNormal, _RefListPara, _AutoMergeConsecRefs, _AutoPopRefTypeOptions, _AutoCaption,
-        _ChapNumLegal, _AutoInsertRef As Boolean
-    Dim _FigCapCRheadText, _FigCapCRendText, _TabCapCRheadText, _TabCapCRendText, _EquCapCRheadText,
-        _EquCapCRendText As String
+    Dim _RefStyleNormal As Boolean
 
 #Region "Win32 APIs definitions"
     Public Const SW_SHOWMAXIMIZED As Integer = 3
