@@ -138,7 +138,7 @@ Partial Public Class MainForm
     ''' All three stored ranges are reset to the new document's selection, so ranges from the
     ''' previous document are not reused. Errors are ignored.
     ''' </summary>
-    Private Sub wdObj_DocumentChange()
+    Private Sub wdObj_DocumentChange() Handles _wdObj.DocumentChange
         Try
             If wdObj.Documents.Count > 0 Then
                 With wdObj.Selection
@@ -152,7 +152,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub wdObj_Quit()
+    Private Sub wdObj_Quit() Handles _wdObj.Quit
         ' This Word event may arrive off the UI thread. Checking is turned off while the forms are
         ' closed and turned back on at the end.
         Control.CheckForIllegalCrossThreadCalls = False
@@ -172,15 +172,15 @@ Partial Public Class MainForm
         Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
-    Private Sub wdObj_WindowActivate(ByVal Doc As Word.Document, ByVal Wn As Word.Window)
+    Private Sub wdObj_WindowActivate(ByVal Doc As Word.Document, ByVal Wn As Word.Window) Handles _wdObj.WindowActivate
         isWordWindowActive = True
     End Sub
 
-    Private Sub wdObj_WindowDeactivate(ByVal Doc As Word.Document, ByVal Wn As Word.Window)
+    Private Sub wdObj_WindowDeactivate(ByVal Doc As Word.Document, ByVal Wn As Word.Window) Handles _wdObj.WindowDeactivate
         isWordWindowActive = False
     End Sub
 
-    Private Sub wdObj_WindowSelectionChange(ByVal Sel As Word.Selection)
+    Private Sub wdObj_WindowSelectionChange(ByVal Sel As Word.Selection) Handles _wdObj.WindowSelectionChange
         ' While a key is held down, only the shift-navigation selection runs. All recording, style
         ' capture and auto-insertion are skipped until a later selection change.
         If isKeyDown Then
@@ -201,7 +201,7 @@ Partial Public Class MainForm
                     winSelChgThread.Join()
                 ElseIf winSelChgThread.ThreadState = Threading.ThreadState.Stopped Then
                     '避免线程已释放时不能继续调用线程的错误
-                    winSelChgThread = New Threading.Thread(AddressOf RecordCurrentSelection)
+                    winSelChgThread = New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf RecordCurrentSelection))
                     ' The new thread does not take the UI culture set on this thread, so the
                     ' English culture is set on it explicitly.
                     If enVersion Then winSelChgThread.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
@@ -266,7 +266,7 @@ Partial Public Class MainForm
         SetForegroundWindowInternal(Me.Handle) '避免右键菜单弹出时出现焦点问题
         cmsRefTypeLabels.Show(New Point(Control.MousePosition.X, Control.MousePosition.Y))
 
-        Control.CheckForIllegalCrossThreadCalls = False
+        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
     Private Sub ShowCmsMediaTypeLabelsAtMousePos()
@@ -275,7 +275,7 @@ Partial Public Class MainForm
         SetForegroundWindowInternal(Me.Handle) '避免右键菜单弹出时出现焦点问题
         cmsMediaTypeLabels.Show(New Point(Control.MousePosition.X, Control.MousePosition.Y))
 
-        Control.CheckForIllegalCrossThreadCalls = False
+        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
     '根据设定的大小调整图片尺寸

@@ -372,7 +372,7 @@ Partial Public Class MainForm
         ' Join blocks the UI thread until the worker is done, so the items are in their final
         ' state before the drop-down shows. The check is switched back on only after Join.
         Control.CheckForIllegalCrossThreadCalls = False
-        Dim newThread1 As New Thread(AddressOf PreCheckIndex4tsmiMultiFigLayout)
+        Dim newThread1 As New Thread(AddressOf PreCheckMFLSI4tsmiMultiFigLayout)
         ' A new thread does not inherit this thread's UI culture in .NET 4.0, so the English
         ' culture is set explicitly for resource strings looked up on the worker.
         If enVersion Then
@@ -418,7 +418,7 @@ Partial Public Class MainForm
 
     Private Sub tsmiFields_DropDownOpening(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiFields.DropDownOpening
         Control.CheckForIllegalCrossThreadCalls = False
-        Dim newThread1 As New Thread(AddressOf PreCheckIndex4tsmiAdd2Bm)
+        Dim newThread1 As New Thread(AddressOf PreCheck4tsmiFields)
         If enVersion Then
             newThread1.CurrentUICulture = New CultureInfo("en-US")
         End If

@@ -115,7 +115,7 @@ Partial Public Class MainForm
         ' The worker runs after the registration gate has set the items, with the same disable,
         ' Join and restore pattern as above.
         Control.CheckForIllegalCrossThreadCalls = False
-        Dim threadPara As New Thread(AddressOf PreCheckTsmisParaI)
+        Dim threadPara As New Thread(AddressOf PreCheckPara4tsmiPara)
         If enVersion Then threadPara.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
         threadPara.Start()
         threadPara.Join() '等待线程结束
@@ -124,7 +124,7 @@ Partial Public Class MainForm
 
     Private Sub tsmiFig_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiFig.DropDownOpening
         Control.CheckForIllegalCrossThreadCalls = False
-        Dim threadFig As New Thread(AddressOf PreCheckTsmisFigI)
+        Dim threadFig As New Thread(AddressOf PreCheckRng4tsmiFig)
         If enVersion Then threadFig.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
         threadFig.Start()
         threadFig.Join() '等待线程结束

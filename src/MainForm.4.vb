@@ -463,8 +463,8 @@ Partial Public Class MainForm
         drawerPopUpLoc = Me.Location
 
         Me.ShowInTaskbar = False
-        Me.Visible = True
         InitCtrls()
+        Me.Visible = True
     End Sub
 
     Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -522,7 +522,7 @@ Partial Public Class MainForm
         Else
             bPicFileNotFound = True
             Dim firstItemNotFound = (From picItem In mruObj.mruXElem.Descendants("PicItem") Where _
-                                    picItem.@Name = targePath).First()
+                                    fileDir & picItem.@Name = targePath).First()
             MessageBox.Show(My.Resources.TadStrings.msgRecentPicFileNotFound & firstItemNotFound.@Name.ToString,
                             My.Resources.TadStrings.msgPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -614,7 +614,7 @@ Partial Public Class MainForm
     End Function
 
 
-    Private Function ChkPattern4PurchSN(ByVal sn As String) As Boolean
+    Friend Function ChkPattern4PurchSN(ByVal sn As String) As Boolean
         Dim regexObj = New Regex("^([\dA-Z]{6}-){4}[\dA-Z]{6}$")
         Return If(regexObj.IsMatch(sn), True, False)
     End Function

@@ -5,7 +5,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region " Check trial serial number "
-    Private Function ChkPattern4TrialSN(sn As String) As Boolean
+    Friend Function ChkPattern4TrialSN(sn As String) As Boolean
         ' Accepts exactly five blocks of five digits or upper-case letters joined by hyphens, 29
         ' characters in all; lower case, spaces or a trailing newline fail the anchored match, and
         ' a Nothing argument makes IsMatch throw.

@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("OfficeStandIn"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Debug"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+65a9687e7a2ee220b8d54a8b77db206764c7df02"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+46a93de4548caf0436b4a82f118ff78951093c97"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("OfficeStandIn"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("OfficeStandIn"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0")> 

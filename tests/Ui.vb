@@ -1,0 +1,79 @@
+Imports System.Threading
+
+''' <summary>
+''' Runs test code on one long-lived UI thread with a message loop, as the program's own
+''' Application.Run does, and starts the program there the way My.MyApplication does.
+''' Modal dialogs opened by the program are answered by <see cref="CloseDialogs"/>.
+''' </summary>
+Public Module Ui
+    Private ctx As Control
+    Private ReadOnly ready As New ManualResetEvent(False)
+
+    Private Sub EnsureThread()
+        If ctx IsNot Nothing Then Return
+        Dim t As New Thread(Sub()
+                                ctx = New Control()
+                                ctx.CreateControl()
+                                Dim h = ctx.Handle
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>Runs f on the UI thread and returns its result.</summary>
+    Public Function Run(Of T)(f As Func(Of T)) As T
+        EnsureThread()
+        Return CType(ctx.Invoke(f), T)
+    End Function
+
+    Public Sub Run(a As Action)
+        EnsureThread()
+        ctx.Invoke(a)
+    End Sub
+
+    ''' <summary>Lets the UI thread handle what is pending (timers, BeginInvoke, Shown).</summary>
+    Public Sub Pump(Optional ms As Integer = 300)
+        Dim until = DateTime.Now.AddMilliseconds(ms)
+        Do While DateTime.Now < until
+            Run(Sub() Application.DoEvents())
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Closes every open form of type T (a modal dialog returns from ShowDialog).</summary>
+    Public Function CloseDialogs(Of T As Form)() As Integer
+        Return Run(Function()
+                       Dim open = Application.OpenForms.OfType(Of T)().ToList()
+                       For Each f In open : f.Close() : Next
+                       Return open.Count
+                   End Function)
+    End Function
+
+    ''' <summary>
+    ''' The program's MainForm, started as My.MyApplication starts it (the default instance,
+    ''' shown on the UI thread), once per test run. The registration dialog that the licence
+    ''' check shows while unregistered is closed, as a user would close it.
+    ''' </summary>
+    Public ReadOnly Property Main As MainForm
+        Get
+            EnsureThread()
+            Static started As MainForm
+            If started Is Nothing Then
+                ctx.BeginInvoke(New Action(Sub() ThesesAssistDrawer_Word.My.MyProject.Forms.MainForm.Show()))
+                Dim until = DateTime.Now.AddSeconds(30)
+                Do While DateTime.Now < until
+                    Thread.Sleep(100)
+                    If CloseDialogs(Of RegistrationTrialForm)() > 0 Then Continue Do
+                    If Run(Function() Application.OpenForms.OfType(Of MainForm)().Any(Function(f) f.Visible)) Then Exit Do
+                Loop
+                Pump()
+                started = Run(Function() ThesesAssistDrawer_Word.My.MyProject.Forms.MainForm)
+            End If
+            Return started
+        End Get
+    End Property
+End Module
