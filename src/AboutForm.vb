@@ -1,5 +1,5 @@
 ''' <summary>
-''' Product name, version and copyright, all taken from the assembly.
+''' Product name, version and copyright, all taken from the program's assembly.
 ''' </summary>
 Public Class AboutForm
     Inherits System.Windows.Forms.Form
@@ -10,7 +10,8 @@ Public Class AboutForm
     Private WithEvents btnOK As New Button()
 
     Public Sub New()
-        Me.Text = "关于 " & Application.ProductName
+        Dim info As New ApplicationServices.AssemblyInfo(GetType(AboutForm).Assembly)
+        Me.Text = "关于 " & info.ProductName
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -18,12 +19,12 @@ Public Class AboutForm
         Me.ClientSize = New Size(320, 130)
         Me.Icon = My.Resources.AppIcon
 
-        lblProduct.Text = Application.ProductName
+        lblProduct.Text = info.ProductName
         lblProduct.Font = New Font(Me.Font, FontStyle.Bold)
         lblProduct.SetBounds(12, 12, 296, 20)
-        lblVersion.Text = "版本 " & Application.ProductVersion
+        lblVersion.Text = "版本 " & info.Version.ToString(3)
         lblVersion.SetBounds(12, 38, 296, 20)
-        lblCopyright.Text = My.Application.Info.Copyright
+        lblCopyright.Text = info.Copyright
         lblCopyright.SetBounds(12, 64, 296, 20)
         btnOK.Text = "确定"
         btnOK.SetBounds(233, 95, 75, 25)

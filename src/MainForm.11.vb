@@ -192,6 +192,8 @@ Partial Public Class MainForm
             figCapInserting OrElse
             tabCapInserting OrElse
             equCapInserting) Then  '快速插入题注时不必重新记录selection
+            ' Auto caption first, while prevRng still holds the selection before this change.
+            WindowSelectionChange(Sel)
             ' Start followed by Join runs the work synchronously, on a separate thread object. A
             ' thread can be started only once, so a stopped thread is replaced by a new one. In
             ' any other state, or when the field is Nothing, nothing is recorded.
@@ -250,6 +252,10 @@ Partial Public Class MainForm
 
             wdObj.ScreenUpdating = True
         End If
+
+        ' A picture pasted or inserted comes selected; with AutoChangePicSize it takes the preset
+        ' size once this event is over (timerAutoChangeFigSize).
+        If AutoChangePicSize AndAlso Sel.InlineShapes.Count <> 0 Then timerAutoChangeFigSize.Start()
 
         ' The flag is true only for exactly one field. Zero fields, or two or more, give false.
         If wdObj.Selection.Fields.Count = 1 Then

@@ -183,7 +183,7 @@ Partial Public Class MainForm
             curRngEnd = .End
 
             ' The cursor is still in the same paragraph, so there is nothing to select.
-            If prevRng.Paragraphs(1).ID = .Paragraphs(1).ID Then
+            If prevRng.Paragraphs(1).Range.Start = .Paragraphs(1).Range.Start Then
                 wdObj.System.Cursor = Word.WdCursorType.wdCursorNormal
                 Exit Sub
             End If
@@ -237,6 +237,7 @@ Partial Public Class MainForm
         Else
             InsertTOC4Rng(curBmLockRange)
         End If
+        UpdateToc()
 
     End Sub
 

@@ -85,7 +85,7 @@ Partial Public Class MainForm
     ''' of part 1 gives at least 8 characters, and parts 2 and 3 plus 2 characters of part 4 give at
     ''' least 12.
     ''' </summary>
-    Friend Function CalcTadId4mTc(ByVal tc As String) As String
+    Friend Function CalcTadId4mTc(ByVal tc As String, Optional ByVal baseKey As String = Nothing) As String
         ' Digits 0-9 then uppercase A-Z, mapped to 0..35. Any other character, lowercase included,
         ' throws KeyNotFoundException at the lookups below, so both the UUID and the code must be
         ' uppercase.
@@ -104,8 +104,8 @@ Partial Public Class MainForm
 
         ' The SMBIOS UUID splits into groups of 8-4-4-4-12. Group 0 gives the 8 key characters for
         ' the first half and group 4 the 12 for the second. An empty UUID leaves a single split
-        ' element, so index 4 throws.
-        Dim baseKey As String = GetUuid()
+        ' element, so index 4 throws. The machine's UUID unless one is given.
+        If baseKey Is Nothing Then baseKey = GetUuid()
         Dim baseKeySplits As String() = baseKey.Split("-"c)
         Dim baseKey4m1 As String = baseKeySplits(0)
         Dim baseKey4m2 As String = baseKeySplits(4)
@@ -152,7 +152,7 @@ Partial Public Class MainForm
     ''' plus 2 characters of part 2 must give at least 8 characters, and parts 3 and 4 together at
     ''' least 12.
     ''' </summary>
-    Friend Function CalcTadId4mRc(ByVal rc As String) As String
+    Friend Function CalcTadId4mRc(ByVal rc As String, Optional ByVal baseKey As String = Nothing) As String
         Dim arNums As Char() = New Char() {"0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c, _
                                 "A"c, "B"c, "C"c, "D"c, "E"c, "F"c, "G"c, "H"c, "I"c, "J"c, "K"c, _
                                 "L"c, "M"c, "N"c, "O"c, "P"c, "Q"c, "R"c, "S"c, "T"c, "U"c, "V"c, _
@@ -166,7 +166,7 @@ Partial Public Class MainForm
             dict.Add(arNums(i), arInts(i))
         Next
 
-        Dim baseKey As String = GetUuid()
+        If baseKey Is Nothing Then baseKey = GetUuid()
         Dim baseKeySplits As String() = baseKey.Split("-"c)
         Dim baseKey4m1 As String = baseKeySplits(0)
         Dim baseKey4m2 As String = baseKeySplits(4)

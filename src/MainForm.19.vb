@@ -426,11 +426,13 @@ Partial Public Class MainForm
                 End If
             End If
             'force page field update
+            If addContentsPage Then
             With wdObj.ActiveDocument.TablesOfContents(1)
                 .TabLeader = Word.WdTabLeader.wdTabLeaderDots '在更新前先设置省略号
                 .Update()
                 .Update()
             End With
+            End If
             For Each wdSectionObj As Word.Section In wdObj.ActiveDocument.Sections
                 ' Only the page-number side is refreshed: footers when pageNumLoc is below 3,
                 ' headers otherwise. This makes PAGE, PAGEREF and STYLEREF show final values.

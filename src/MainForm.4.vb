@@ -211,6 +211,11 @@ Partial Public Class MainForm
                     End If
                     Exit Select
                 Case WM_MBUTTONUP
+                    ' A middle click with the pop-up key held repeats the last command: the recently
+                    ' used one when the function menu pops up, else the last main function.
+                    If PopUpDrawer AndAlso IsKeyDown4PopUpDrawer() Then
+                        If PopUpFuncMenu Then timerExecuteRecentCmd.Start() Else timerExecuteRecentMainFuncCmd.Start()
+                    End If
                     If prevKeyCode = 4 Then
                         If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                             ShowPlanetWheelIfKeyMatch(Keys.MButton)
@@ -454,6 +459,7 @@ Partial Public Class MainForm
         InitVars()
 
         InitProps()
+        InitStyleNames()
         Me.Icon = My.Resources.AppIcon
 
         Me.BackgroundImage = My.Resources.b_l_d0_c 'load these three props for setting initial postion of <me>.
@@ -464,6 +470,7 @@ Partial Public Class MainForm
 
         Me.ShowInTaskbar = False
         InitCtrls()
+        RegHooksAndHotKeys()
         Me.Visible = True
     End Sub
 

@@ -262,6 +262,8 @@ Partial Public Class MainForm
             PlanetWheelSetups = GetPlanetWheelSetups()
 
             ThesisTemplateSetups = GetThesisTemplateSetups()
+            ' The user style names (headings, normal, reference list, appendix) follow the template.
+            UpdateUserStyleNames()
 
         End With
 

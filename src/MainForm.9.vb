@@ -149,6 +149,9 @@ Partial Public Class MainForm
             Registered = False
             TryIt = False
             RegWhileTryIt = False
+            ' UrlHome points the maker's site elsewhere (here the stand-in server on this machine);
+            ' blank keeps the program's own address.
+            If .Element("UrlHome").Value <> "" Then urlHome = .Element("UrlHome").Value
             rc = .Element("SerialNumber").Value
             miscsInTemplate = .Element("Miscellaneous").Value
             regTime = .Element("RegTime").Value
@@ -157,6 +160,7 @@ Partial Public Class MainForm
                 If CheckData4Purch2(rc, IIf(enVersion, "E", "S"), "T", miscsInTemplate, xmlCt) Then
                     Registered = True
                     UpdateMruXmlFileMisc("l")
+                    StartLicenceChecks()
                 Else
                     If CheckTadId4Rc(rc) Then
                         ' If connection to the Web service fails, one can still use TAd for purchPeriod days and get prompt for connecting to the web.

@@ -21,22 +21,46 @@ Partial Public Class MainForm
     Private ReadOnly equRightModis() As String = {"", ")", "]", "}", "】"}
 
     ''' <summary>
-    ''' One caption per selected picture; with FigCapSharing one caption for all pictures of
-    ''' InlineShapes4MultiFigCap (after the last one, or before the first when placed above). With
-    ''' no picture selected the caption goes to the selection's paragraph.
+    ''' Word's built-in style names in the program's language (as IsHeadingBuiltIn names them),
+    ''' then the user's names from the current template, blanks filled with the built-in ones.
+    ''' Run once the settings are read.
+    ''' </summary>
+    Private Sub InitStyleNames()
+        snNormal = If(enVersion, "Normal", "正文")
+        snCaption = If(enVersion, "Caption", "题注")
+        snListParagraph = If(enVersion, "List Paragraph", "列出段落")
+        snFootnoteText = If(enVersion, "Footnote Text", "脚注文本")
+        snEndnoteText = If(enVersion, "Endnote Text", "尾注文本")
+        For i As Integer = 0 To 8
+            snHeading(i) = If(enVersion, "Heading ", "标题 ") & (i + 1)
+        Next
+        UpdateUserStyleNames()
+        ModifyUserStyleNames()
+    End Sub
+
+    ''' <summary>
+    ''' TrailingChar and TrailingChar4CapLbl hold the name of the character, as the settings
+    ''' dialog lists it and mru.dat keeps it (a bare space or tab would not survive the XML file).
+    ''' </summary>
+    Private Function GetTrailingText(ByVal name As String) As String
+        Select Case name
+            Case "制表符", "Tab" : Return vbTab
+            Case "空格", "Space" : Return " "
+            Case Else : Return name
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' One caption per selected picture (for SeparateFigCapForm, one in each cell of its table);
+    ''' with FigCapSharing one figure caption for the whole table ShareFigCapForm laid the pictures
+    ''' in, above or below it. With no picture selected the caption goes to the selection's
+    ''' paragraph.
     ''' </summary>
     Private Sub InsertFigCaption()
         figCapInserting = True
         Dim anchors As New List(Of Word.Range)
         Dim sel As Word.Selection = wdObj.Selection
-        If FigCapSharing Then
-            Dim first As Integer = If(BilinForFig.isBilin, BilinForFig.idxLbl1, CapParsForFigCur)
-            If CapParsForFig(first).pos = Word.WdCaptionPosition.wdCaptionPositionAbove Then
-                anchors.Add(InlineShapes4MultiFigCap(0).Range)
-            Else
-                anchors.Add(InlineShapes4MultiFigCap(InlineShapes4MultiFigCap.Length - 1).Range)
-            End If
-        ElseIf sel.InlineShapes.Count <> 0 Then
+        If Not FigCapSharing AndAlso sel.InlineShapes.Count <> 0 Then
             For i As Integer = 1 To sel.InlineShapes.Count
                 anchors.Add(sel.InlineShapes(i).Range)
             Next
@@ -46,7 +70,7 @@ Partial Public Class MainForm
 
         Dim capEnd As Word.Range = Nothing
         For Each anchor As Word.Range In anchors
-            capEnd = InsertFigOrTabCaption(anchor, False)
+            capEnd = InsertFigOrTabCaption(anchor, False, FigCapSharing)
         Next
         wdObj.ActiveDocument.Fields.Update()
         capEnd.Select()
@@ -60,7 +84,7 @@ Partial Public Class MainForm
     Private Sub InsertTabCaption()
         tabCapInserting = True
         Dim anchor As Word.Range = wdObj.Selection.Range
-        Dim capEnd As Word.Range = InsertFigOrTabCaption(anchor, anchor.Tables.Count <> 0)
+        Dim capEnd As Word.Range = InsertFigOrTabCaption(anchor, True, anchor.Tables.Count <> 0)
         wdObj.ActiveDocument.Fields.Update()
         capEnd.Select()
         tabCapInserting = False
@@ -92,23 +116,24 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Makes the caption paragraph(s) of a picture or table and fills them. A bilingual caption
     ''' gets a second line, with the other label, below the first. Returns the end of the first
-    ''' line, where the user types the caption text.
+    ''' line, where the user types the caption text. atTable places it at the anchor's table
+    ''' instead of its paragraph.
     ''' </summary>
-    Private Function InsertFigOrTabCaption(ByVal anchor As Word.Range, ByVal isTab As Boolean) As Word.Range
+    Private Function InsertFigOrTabCaption(ByVal anchor As Word.Range, ByVal isTab As Boolean, ByVal atTable As Boolean) As Word.Range
         Dim parsArr() As ModTypeDef.CaptionParamsForFigAndTab = If(isTab, CapParsForTab, CapParsForFig)
         Dim bilin As ModTypeDef.BilinForFigAndTab = If(isTab, BilinForTab, BilinForFig)
         Dim first As Integer = If(bilin.isBilin, bilin.idxLbl1, If(isTab, CapParsForTabCur, CapParsForFigCur))
         Dim above As Boolean = parsArr(first).pos = Word.WdCaptionPosition.wdCaptionPositionAbove
 
-        Dim p1 As Integer = AddCapPara(anchor, above, isTab)
-        FillCaption(p1, parsArr(first), "", "", TrailingChar)
+        Dim p1 As Integer = AddCapPara(anchor, above, atTable)
+        FillCaption(p1, parsArr(first), "", "", GetTrailingText(TrailingChar))
         Dim line1 As Word.Range = wdObj.ActiveDocument.Range(p1, p1).Paragraphs(1).Range
         FormatCapPara(line1, parsArr(first))
         ' Collapsed at the end of line 1, so it stays before the paragraph mark typed for line 2.
         Dim capEnd As Word.Range = wdObj.ActiveDocument.Range(line1.End - 1, line1.End - 1)
         If bilin.isBilin Then
             Dim p2 As Integer = AddCapPara(line1, False, False)
-            FillCaption(p2, parsArr(1 - first), "", "", TrailingChar)
+            FillCaption(p2, parsArr(1 - first), "", "", GetTrailingText(TrailingChar))
             FormatCapPara(wdObj.ActiveDocument.Range(p2, p2).Paragraphs(1).Range, parsArr(1 - first))
         End If
         Return capEnd
@@ -119,9 +144,9 @@ Partial Public Class MainForm
     ''' start. The new paragraph mark is typed just before the old one (below) or at the paragraph
     ''' start (above); for a table, just after it or into the paragraph mark before it.
     ''' </summary>
-    Private Function AddCapPara(ByVal anchor As Word.Range, ByVal above As Boolean, ByVal isTab As Boolean) As Integer
+    Private Function AddCapPara(ByVal anchor As Word.Range, ByVal above As Boolean, ByVal atTable As Boolean) As Integer
         Dim p, offset As Integer
-        If isTab Then
+        If atTable Then
             If above Then p = anchor.Tables(1).Range.Start - 1 : offset = 1 Else p = anchor.Tables(1).Range.End : offset = 0
         Else
             With anchor.Paragraphs(1).Range
@@ -146,7 +171,7 @@ Partial Public Class MainForm
             doc.Range(p, p).Text = capSepSymbols(pars.sepSymbol)
             doc.Range(p, p).Fields.Add(doc.Range(p, p), Word.WdFieldType.wdFieldEmpty, "STYLEREF """ & If(apx, snAppendixHeadUser, snHeadingUser(pars.chapterLevel)) & """ \s" & If(ChapNumLegal, " \* ARABIC", ""), False)
         End If
-        doc.Range(p, p).Text = If(pars.notInclLbl, "", pars.lbl & TrailingChar4CapLbl) & leftModi
+        doc.Range(p, p).Text = If(pars.notInclLbl, "", pars.lbl & GetTrailingText(TrailingChar4CapLbl)) & leftModi
     End Sub
 
     Private Sub FormatCapPara(ByVal para As Word.Range, ByVal pars As ModTypeDef.CaptionParams)
@@ -244,9 +269,14 @@ Partial Public Class MainForm
             End If
         End If
 
+        ' A caption (or an equation number) is told by its numbering SEQ field.
         Dim para As Word.Range = sel.Paragraphs(1).Range
         Dim stl As String = CType(para.Style, Word.Style).NameLocal
-        If stl = snCaption OrElse para.OMaths.Count <> 0 Then
+        Dim isCap As Boolean = False
+        For Each fd As Word.Field In para.Fields
+            If fd.Code.Text.Trim.StartsWith("SEQ ") AndAlso Not fd.Code.Text.Contains("\h") Then isCap = True
+        Next
+        If isCap Then
             refType = CrossRefType.Caption
         ElseIf Array.IndexOf(snHeadingUser, stl) >= 0 OrElse stl = snAppendixHeadUser Then
             refType = CrossRefType.Heading
@@ -303,8 +333,8 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Inserts the recorded reference at the selection: a caption with its head and end texts, a
     ''' heading or selected text by REF, a page by PAGEREF, a numbered list item as a bracketed
-    ''' number, superscript unless RefStyleNormal, joined to a group ending just before it when
-    ''' AutoMergeConsecRefs ("[1]" then "[1,2]").
+    ''' number, superscript unless RefStyleNormal, merged with a group ending just before it when
+    ''' AutoMergeConsecRefs ("[1,2]", "[1-3]").
     ''' </summary>
     Private Sub InsertReference()
         If IsNothing(curBmName) OrElse Not CheckBmExist(curBmName) Then Return
@@ -317,16 +347,37 @@ Partial Public Class MainForm
                 AddRefField("REF " & curBmName & " \h")
                 sel.TypeText(Choose(k + 1, FigCapCRendText, TabCapCRendText, EquCapCRendText))
             Case CrossRefType.NumberedItem
-                Dim merge As Boolean = AutoMergeConsecRefs AndAlso sel.Start > 0 AndAlso doc.Range(sel.Start - 1, sel.Start).Text = "]"
-                If merge Then sel.MoveLeft(Word.WdUnits.wdCharacter, 1)
+                ' A group "[...]" of references just before the cursor takes the new number as
+                ' AddEndNote merges endnotes: "[1]" becomes "[1,2]"; "[1,2]" becomes "[1-3]" and
+                ' "[1-3]" becomes "[1-4]", the former last number hidden in an empty field.
+                Dim grp As Word.Range = Nothing
+                If AutoMergeConsecRefs AndAlso sel.Start > 0 AndAlso doc.Range(sel.Start - 1, sel.Start).Text = "]" Then
+                    For i As Integer = sel.Start - 1 To sel.Paragraphs(1).Range.Start + 1 Step -1
+                        If doc.Range(i - 1, i).Text = "[" Then grp = doc.Range(i - 1, sel.Start) : Exit For
+                    Next
+                    If Not IsNothing(grp) AndAlso grp.Fields.Count = 0 Then grp = Nothing
+                End If
                 Dim st As Integer = sel.Start
-                sel.TypeText(If(merge, ",", "["))
-                AddRefField("REF " & curBmName & " \n \h")
-                If Not merge Then sel.TypeText("]")
-                Dim refRng As Word.Range = doc.Range(st, sel.Start)
-                SetOrUnsetFontSuperscript(refRng)
+                If IsNothing(grp) Then
+                    sel.TypeText("[")
+                    AddRefField("REF " & curBmName & " \n \t \h")
+                    sel.TypeText("]")
+                Else
+                    Dim grpText As String = grp.Text
+                    Dim merged As Boolean = grpText.Contains(",") OrElse grpText.Contains("-")
+                    If merged Then
+                        Dim sepPos As Integer = grp.Fields(1).Result.End + 1
+                        If grpText.Contains(",") Then doc.Range(sepPos, sepPos + 1).Text = "-"
+                        AddBracedField4EndnoteRef(doc.Range(grp.Fields(grp.Fields.Count).Code.Start - 1, grp.End - 1))
+                    End If
+                    doc.Range(grp.End - 1, grp.End - 1).Select()
+                    st = sel.Start
+                    If Not merged Then sel.TypeText(",")
+                    AddRefField("REF " & curBmName & " \n \t \h")
+                End If
+                SetOrUnsetFontSuperscript(doc.Range(st, sel.Start))
                 autoRefStyleSuper = Not RefStyleNormal
-                If merge Then sel.MoveRight(Word.WdUnits.wdCharacter, 1)
+                If Not IsNothing(grp) Then doc.Range(grp.End, grp.End).Select()
             Case CrossRefType.Page
                 AddRefField("PAGEREF " & curBmName & " \h")
             Case Else

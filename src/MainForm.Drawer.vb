@@ -121,54 +121,103 @@ Partial Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' Paints the photo frame at the drawer size, turned by PhotoFrmPos quarter turns, with the
-    ''' current photo (targePath) inside it, upright or lying as PhotoFrmPortrait says. White is the
-    ''' form's TransparencyKey, so the corners outside the frame stay see-through.
+    ''' The photo shown in the frame, read from targePath by ChangeBkImage.
+    ''' </summary>
+    Private drawerPhoto As Image
+
+    ''' <summary>
+    ''' The photo window: 3/4 of the side one way and 9/16 the other (4:3), centred, standing in a
+    ''' portrait frame and lying in a landscape one, before the frame is turned by PhotoFrmPos.
+    ''' </summary>
+    Private Function GetPhotoRect() As Rectangle
+        Dim side As Integer = GetDrawerSide()
+        Dim longSide As Integer = side * 3 \ 4
+        Dim shortSide As Integer = side * 9 \ 16
+        If PhotoFrmPortrait Then
+            Return New Rectangle((side - shortSide) \ 2, (side - longSide) \ 2, shortSide, longSide)
+        End If
+        Return New Rectangle((side - longSide) \ 2, (side - shortSide) \ 2, longSide, shortSide)
+    End Function
+
+    ''' <summary>
+    ''' The frame at the drawer size, turned by PhotoFrmPos quarter turns, becomes the background,
+    ''' and the current photo (targePath) is read for MainForm_Paint. White is the form's
+    ''' TransparencyKey, so what lies outside the frame stays see-through.
     ''' </summary>
     Private Sub ChangeBkImage()
         Dim side As Integer = GetDrawerSide()
         Dim bkImage As New Bitmap(side, side)
-        Dim frame As Image = My.Resources.b_l_d0_c
-        Select Case PhotoFrmPos Mod 4
-            Case 1
-                frame.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            Case 2
-                frame.RotateFlip(RotateFlipType.Rotate180FlipNone)
-            Case 3
-                frame.RotateFlip(RotateFlipType.Rotate270FlipNone)
-        End Select
-
-        Using g As Graphics = Graphics.FromImage(bkImage)
+        Using frame As Image = My.Resources.b_l_d0_c, g As Graphics = Graphics.FromImage(bkImage)
+            frame.RotateFlip(CType(PhotoFrmPos Mod 4, RotateFlipType))
             g.Clear(Color.White)
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             g.DrawImage(frame, 0, 0, side, side)
-
-            ' The photo window takes 3/4 of the side one way and 9/16 the other, i.e. 4:3.
-            Dim longSide As Integer = side * 3 \ 4
-            Dim shortSide As Integer = side * 9 \ 16
-            Dim photoRect As Rectangle
-            If PhotoFrmPortrait Then
-                photoRect = New Rectangle((side - shortSide) \ 2, (side - longSide) \ 2, shortSide, longSide)
-            Else
-                photoRect = New Rectangle((side - longSide) \ 2, (side - shortSide) \ 2, longSide, shortSide)
-            End If
-
-            If File.Exists(targePath) Then
-                ' Read through a managed stream: GDI+ itself does not know the path as the program writes it.
-                Using photoStream As New FileStream(targePath, FileMode.Open, FileAccess.Read), photo As Image = Image.FromStream(photoStream)
-                    ' The photo fills the window, its middle part kept when the shapes differ.
-                    Dim scale As Single = Math.Max(photoRect.Width / photo.Width, photoRect.Height / photo.Height)
-                    Dim srcW As Single = photoRect.Width / scale
-                    Dim srcH As Single = photoRect.Height / scale
-                    Dim srcRect As New RectangleF((photo.Width - srcW) / 2, (photo.Height - srcH) / 2, srcW, srcH)
-                    g.DrawImage(photo, photoRect, srcRect, GraphicsUnit.Pixel)
-                End Using
-            End If
         End Using
-        frame.Dispose()
-
         Me.BackgroundImage = bkImage
         Me.BackgroundImageLayout = ImageLayout.None
+
+        If Not IsNothing(drawerPhoto) Then drawerPhoto.Dispose() : drawerPhoto = Nothing
+        If File.Exists(targePath) Then
+            ' Read through a managed stream: GDI+ itself does not know the path as the program writes it.
+            Using photoStream As New FileStream(targePath, FileMode.Open, FileAccess.Read), photo As Image = Image.FromStream(photoStream)
+                drawerPhoto = New Bitmap(photo)
+            End Using
+        End If
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' The photo fills its window in the frame, its middle part kept when the shapes differ, and
+    ''' is turned with the frame.
+    ''' </summary>
+    Private Sub MainForm_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
+        If IsNothing(drawerPhoto) Then Return
+        Dim photoRect As Rectangle = GetPhotoRect()
+        Dim scale As Single = Math.Max(photoRect.Width / drawerPhoto.Width, photoRect.Height / drawerPhoto.Height)
+        Dim srcW As Single = photoRect.Width / scale
+        Dim srcH As Single = photoRect.Height / scale
+        Dim srcRect As New RectangleF((drawerPhoto.Width - srcW) / 2, (drawerPhoto.Height - srcH) / 2, srcW, srcH)
+        Dim half As Single = GetDrawerSide() / 2.0F
+        With e.Graphics
+            .TranslateTransform(half, half)
+            .RotateTransform(90 * (PhotoFrmPos Mod 4))
+            .TranslateTransform(-half, -half)
+            .InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+            .DrawImage(drawerPhoto, photoRect, srcRect, GraphicsUnit.Pixel)
+            .ResetTransform()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Left button: a drag starts (orignialLoc is where the drawer was, mouseOffset where the press
+    ''' was on the screen). Right button: the menu of the part pressed, cmsPhoto on the photo and
+    ''' cmsDrawer elsewhere on the drawer.
+    ''' </summary>
+    Private Sub MainForm_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
+        If e.Button = MouseButtons.Left Then
+            orignialLoc = Me.Location
+            mouseOffset = PointToScreen(e.Location)
+        ElseIf e.Button = MouseButtons.Right Then
+            Dim photoRect As Rectangle = GetPhotoRect()
+            ' A quarter turn of the frame lays the centred window on its other side.
+            If PhotoFrmPos Mod 2 = 1 Then photoRect = New Rectangle(photoRect.Y, photoRect.X, photoRect.Height, photoRect.Width)
+            If photoRect.Contains(e.Location) Then
+                cmsPhoto.Show(Me, e.Location)
+            Else
+                cmsDrawer.Show(Me, e.Location)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The drawer follows the mouse while the left button is held; where it is left is the place it
+    ''' goes back to after popping up (oriDrawerLoc).
+    ''' </summary>
+    Private Sub MainForm_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
+        If e.Button <> MouseButtons.Left Then Return
+        currentLoc = PointToScreen(e.Location)
+        Me.Location = New Point(orignialLoc.X + currentLoc.X - mouseOffset.X, orignialLoc.Y + currentLoc.Y - mouseOffset.Y)
+        If Not isDrawerPopUp Then oriDrawerLoc = Me.Location
     End Sub
 
     ''' <summary>
@@ -318,6 +367,9 @@ Partial Public Class MainForm
                     If isHoldThere AndAlso isEditingSCkeys = False AndAlso (SwitchWheelKey = 1 OrElse SwitchWheelKey = 2) Then
                         If SwitchPlanetWheel(vkCode) Then Return -1 'inhibit the arrow key
                     End If
+                    ' The first press of the pop-up key (not its repeats) marks where the mouse is;
+                    ' moving MfFmPopupPixels away from there with the key held pops up (MouseProc).
+                    If prevKeyCode <> vkCode AndAlso IsModiKeyDown4PopUpDrawer(CType(vkCode, Keys)) Then circleCenter = MousePosition
                     prevKeyCode = vkCode
                     prevKbdKeyCode = vkCode
 
@@ -393,6 +445,21 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Licence checks of the timers"
+    ''' <summary>
+    ''' Started once the copy is registered or in trial after an online check: the daily and
+    ''' two-day checks repeat, the five hidden ones (2 to 32 hours) run once each, and each closes
+    ''' the program when its check fails. Not started while unregistered or offline.
+    ''' </summary>
+    Friend Sub StartLicenceChecks()
+        timerCheckData4Trial.Start()
+        timerCheckData4Purch.Start()
+        timerAP.Start()
+        timerCP.Start()
+        timerEP.Start()
+        timerMP.Start()
+        timerRP.Start()
+    End Sub
+
     Private Function ApWdObj(ByVal ParamArray strs() As String) As Boolean
 
         Dim serialNum As String = strs(0)

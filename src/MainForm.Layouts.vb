@@ -6,6 +6,43 @@ Partial Public Class MainForm
 
 #Region "创建论文模板：前置部分"
     ''' <summary>
+    ''' A new document takes the template of ThesisTemplateSetups(CurTemplateSetupID): setup 2 is
+    ''' the academic paper (as SetUpForm restores it), the others are theses.
+    ''' </summary>
+    Private Sub tsmiCreateTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCreateTemplate.Click
+        ClearAndCheckMenuItem(sender)
+        UpdateDropDown4tsmiRecentlyUsed(sender)
+        UpdateDropDown4tsmiFrequentlyUsed(sender)
+        OleMessageFilter.Register()
+
+        wdObj.Documents.Add()
+        If enVersion Then
+            prgsForm = New ProgressForm("Thesis Template Creation", "Creating template ...", CT_GetPrgsMax(), False)
+        Else
+            prgsForm = New ProgressForm("创建论文模板", "模板创建中...", CT_GetPrgsMax(), False)
+        End If
+        prgsForm.TopMost = True
+        prgsForm.Show()
+        Dim rMsgText As String = ""
+        Try
+            If CurTemplateSetupID = 2 Then
+                CreateTemplate4AcademicPaper()
+            Else
+                CreateTemplate4Thesis()
+            End If
+        Catch ex As Exception
+            rMsgText = ex.Message
+            wdObj.ScreenUpdating = True
+        End Try
+
+        prgsForm.Close()
+        DisposeFormAndEmptySpace(prgsForm)
+        If rMsgText <> "" Then MessageBox.Show(rMsgText, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ActivateWdObj2(wdObj)
+        OleMessageFilter.Revoke()
+    End Sub
+
+    ''' <summary>
     ''' Front parts follow each other on new pages of the section after the cover. A page break is
     ''' put in only when the selection is not already at the top of a page (document start or right
     ''' after a section break). The first front part that needs page numbers adds the Roman ones.
@@ -242,8 +279,9 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Applies ThesisTemplateSetups(CurTemplateSetupID) to doc: normal, reference-list, heading 1-9
     ''' and appendix heading styles (font, size, spacing; headings numbered "leftModi number
-    ''' rightModi", with the higher levels' numbers unless dispOnlySelf), and the margins of every
-    ''' section. The selection is left where it is.
+    ''' rightModi", with the higher levels' numbers unless dispOnlySelf), and the margins, header
+    ''' and footer lines and page-number alignment of every section. The selection is left where
+    ''' it is.
     ''' </summary>
     Private Sub UpdateDocLayouts(ByVal doc As Word.Document)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
@@ -286,8 +324,35 @@ Partial Public Class MainForm
                 .RightMargin = wdObj.CentimetersToPoints(ts.thesisMargins.marginRight)
                 .MirrorMargins = ts.pageLayout.mirrorPage
             End With
+            UL_UpdateHeadersFooters(wdSectionObj.Headers, ts.pageLayout.topHoriLine, ts.pageLayout.topHoriLineWidth, ts.pageNum.pageNumLoc >= 3, ts.pageNum.pageNumLoc)
+            UL_UpdateHeadersFooters(wdSectionObj.Footers, ts.pageLayout.bottomHoriLine, ts.pageLayout.bottomHoriLineWidth, ts.pageNum.pageNumLoc < 3, ts.pageNum.pageNumLoc)
         Next
         wdObj.ScreenUpdating = True
+    End Sub
+
+    ''' <summary>
+    ''' Headers or footers holding text get their line (a top border, as CT_AddChapSec draws both)
+    ''' or lose it; on the page-number side, those holding a page-number field are aligned as
+    ''' pageNumLoc says (0 and 3 centred, 1 and 4 left, others right).
+    ''' </summary>
+    Private Sub UL_UpdateHeadersFooters(ByVal hfs As Word.HeadersFooters, ByVal horiLine As Boolean, ByVal horiLineWidth As Integer, ByVal isPageNumSide As Boolean, ByVal pageNumLoc As Integer)
+        For Each wdHeaderFooter As Word.HeaderFooter In hfs
+            If wdHeaderFooter.Range.Text = vbCr Then Continue For
+            With wdHeaderFooter.Range.ParagraphFormat
+                .Borders(Word.WdBorderType.wdBorderTop).LineStyle = IIf(horiLine, Word.WdLineStyle.wdLineStyleSingle, Word.WdLineStyle.wdLineStyleNone)
+                If horiLine Then .Borders(Word.WdBorderType.wdBorderTop).LineWidth = GetWordLineWidth(horiLineWidth)
+                If isPageNumSide AndAlso wdHeaderFooter.Range.Fields.Count <> 0 Then
+                    Select Case pageNumLoc
+                        Case 0, 3
+                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
+                        Case 1, 4
+                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphLeft
+                        Case Else
+                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
+                    End Select
+                End If
+            End With
+        Next
     End Sub
 
     ''' <summary>
@@ -438,16 +503,36 @@ Partial Public Class MainForm
     Private Sub UnlockRange()
         curBmLockRange = ""
     End Sub
+
+    ''' <summary>
+    ''' Updates the selection's fields, or the whole document's when the selection holds none, as
+    ''' the lock and unlock items do.
+    ''' </summary>
+    Private Sub tsmiFieldsUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiFieldsUpdate.Click
+        ClearAndCheckMenuItem(sender)
+        UpdateDropDown4tsmiRecentlyUsed(sender)
+        UpdateDropDown4tsmiFrequentlyUsed(sender)
+        OleMessageFilter.Register()
+
+        With wdObj.Selection
+            If .Fields.Count <> 0 Then
+                .Fields.Update()
+            Else
+                .Document.Fields.Update()
+            End If
+        End With
+
+        ActivateWdObj2(wdObj)
+        OleMessageFilter.Revoke()
+    End Sub
 #End Region
 
 #Region "下拉菜单预检"
     ''' <summary>
-    ''' A heading bookmark (_TadHea) in the selection's paragraph becomes curBmName, the page the
-    ''' switch fields compare parities with; the switch items need one.
+    ''' The switch fields compare page parities with the page of curBmName, the reference last
+    ''' recorded (RecordRef); they are offered only when that is a heading (_TadHea).
     ''' </summary>
     Private Sub preCheck4tsmiHeaderSwitch()
-        Dim bm As Word.Bookmark = GetSelectionParaTadBookmarkByRefType(CrossRefType.Heading)
-        If bm IsNot Nothing Then curBmName = bm.Name
         tsmiHeaderHeadingSwitch.Enabled = checkBmOfTadHea()
         tsmiHeaderAppendixHeadSwitch.Enabled = checkBmOfTadHea()
     End Sub

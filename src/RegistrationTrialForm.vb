@@ -66,6 +66,7 @@ Public Class RegistrationTrialForm
                     .UpdateMruXmlFileTadId(.CalcTadId4mRc(sn))
                     .UpdateMruXmlFileMisc("l")
                     .UpdateMruXmlFileFnsb("1")
+                    .StartLicenceChecks()
                     Me.Close()
                 End If
             ElseIf .ChkPattern4TrialSN(sn) Then
@@ -75,6 +76,7 @@ Public Class RegistrationTrialForm
                     .UpdateMruXmlFileSerialNum(sn)
                     .UpdateMruXmlFileMisc("l")
                     .UpdateMruXmlFileFnsb("1")
+                    .StartLicenceChecks()
                     Me.Close()
                 End If
             Else

@@ -3,8 +3,8 @@ Imports Word = Microsoft.Office.Interop.Word
 ''' <summary>
 ''' The dialog's jobs. Load shows MainForm's settings: the caption, template and wheel pages edit
 ''' the working copies InitProps takes, every other control is shown from and written back to
-''' MainForm's property of the same name. OK writes them all to MainForm and mru.dat, Cancel only
-''' closes. Stored entries are always replaced by new objects, never changed in place, because the
+''' MainForm's property of the same name. OK writes them all to MainForm and mru.dat, Cancel leaves
+''' them as they were. Stored entries are always replaced by new objects, never changed in place, because the
 ''' copied lists still share their objects with MainForm's.
 ''' </summary>
 Partial Public Class SetUpForm
@@ -34,8 +34,7 @@ Partial Public Class SetUpForm
             fontNames = GetFontNamesAsArray()
             fontSizes = GetFontSizesAsArray()
         End With
-        Dim picSize As ModTypeDef.PictureSize = My.Forms.MainForm.PicSize
-        picSizeAtOpen = New ModTypeDef.PictureSize With {.height = picSize.height, .width = picSize.width}
+        picSizeAtOpen = New ModTypeDef.PictureSize With {.height = My.Forms.MainForm.PicSize.height, .width = My.Forms.MainForm.PicSize.width}
         InitProps()
         isShowing = True
         LoadItemsForTabPage1Combos()
@@ -50,11 +49,10 @@ Partial Public Class SetUpForm
         nudCountLeft.Enabled = False
         nudCountCharged.Enabled = False
         For Each p As String In NumPrefixes()
-            Dim prefix As String = p
-            AddHandler CType(Find("cbo" & p & "NumStyle"), ComboBox).SelectedIndexChanged, Sub() ShowNumDisplay(prefix)
-            AddHandler Find("txt" & p & "LeftModi").TextChanged, Sub() ShowNumDisplay(prefix)
-            AddHandler Find("txt" & p & "RightModi").TextChanged, Sub() ShowNumDisplay(prefix)
-            If p <> "AppendixHead" AndAlso p <> "Lvl1" Then AddHandler CType(Find("chk" & p & "DispOnlySelf"), CheckBox).CheckedChanged, Sub() ShowNumDisplay(prefix)
+            AddHandler CType(Find("cbo" & p & "NumStyle"), ComboBox).SelectedIndexChanged, Sub() ShowNumDisplay(p)
+            AddHandler Find("txt" & p & "LeftModi").TextChanged, Sub() ShowNumDisplay(p)
+            AddHandler Find("txt" & p & "RightModi").TextChanged, Sub() ShowNumDisplay(p)
+            If p <> "AppendixHead" AndAlso p <> "Lvl1" Then AddHandler CType(Find("chk" & p & "DispOnlySelf"), CheckBox).CheckedChanged, Sub() ShowNumDisplay(p)
         Next
 
         ShowTabPage1()
@@ -607,21 +605,27 @@ Partial Public Class SetUpForm
         ShowTabPage2(curTemplateIdx - 1)
     End Sub
 
-    ''' <summary>Writes the setup shown as its TemplateSetup element of mru.dat.</summary>
     Private Sub btnExportLayout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExportLayout.Click
         SaveFileDialog1.FileName = comboThesisTemplateCaption.Text
-        If SaveFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Return
+        If SaveFileDialog1.ShowDialog(Me) = DialogResult.OK Then ExportTemplateSetup(SaveFileDialog1.FileName)
+    End Sub
+
+    Private Sub btnImportLayout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImportLayout.Click
+        If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then ImportTemplateSetup(OpenFileDialog1.FileName)
+    End Sub
+
+    ''' <summary>Writes the setup shown as its TemplateSetup element of mru.dat.</summary>
+    Friend Sub ExportTemplateSetup(ByVal fileName As String)
         StoreTemplateSetup(curTemplateIdx)
         ' Mru keeps the writer of that element private (see the report of issue 8).
         Dim toXElem As Reflection.MethodInfo = GetType(Mru).GetMethod("TemplateSetupToXElem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        CType(toXElem.Invoke(Nothing, {ThesisTemplateSetups(curTemplateIdx)}), XElement).Save(SaveFileDialog1.FileName)
+        CType(toXElem.Invoke(Nothing, {ThesisTemplateSetups(curTemplateIdx)}), XElement).Save(fileName)
     End Sub
 
-    ''' <summary>Adds the setup of a file written by btnExportLayout, read as mru.dat's setups are.</summary>
-    Private Sub btnImportLayout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImportLayout.Click
-        If OpenFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Return
+    ''' <summary>Adds and shows the setup of a file ExportTemplateSetup wrote, read as mru.dat's setups are.</summary>
+    Friend Sub ImportTemplateSetup(ByVal fileName As String)
         Dim ts As ModTypeDef.TemplateSetup = Nothing
-        My.Forms.MainForm.AssignTemplateSetup(ts, XElement.Load(OpenFileDialog1.FileName), True)
+        My.Forms.MainForm.AssignTemplateSetup(ts, XElement.Load(fileName), True)
         StoreTemplateSetup(curTemplateIdx)
         ThesisTemplateSetups.Add(ts)
         ShowTabPage2(ThesisTemplateSetups.Count - 1)
@@ -664,9 +668,20 @@ Partial Public Class SetUpForm
         Return ContextMenuStrip1.SourceControl.Name.Substring(3).Replace("Heading", "")
     End Function
 
-    ''' <summary>Shows the font and spacing the document's style of the group's name has: spacing in points, line spacing exact or in lines.</summary>
     Private Sub tsmiLoadStyleInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiLoadStyleInfo.Click
-        Dim sic As ModTypeDef.StyleInfoCtrls = StyleCtrls(StylePrefixOfMenu())
+        LoadStyleInfo(StylePrefixOfMenu())
+    End Sub
+
+    Private Sub tsmiUnloadStyleInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiUnloadStyleInfo.Click
+        UnloadStyleInfo(StylePrefixOfMenu())
+    End Sub
+
+    ''' <summary>
+    ''' Shows in group p (e.g. "Normal", "Lvl3") the font and spacing of the document's style it
+    ''' names: spacing in points, line spacing in points when exact, else in lines.
+    ''' </summary>
+    Friend Sub LoadStyleInfo(ByVal p As String)
+        Dim sic As ModTypeDef.StyleInfoCtrls = StyleCtrls(p)
         With My.Forms.MainForm.wdObj
             Dim stl As Word.Style = .ActiveDocument.Styles(sic.cboStyleName.Text)
             ShowComboText(sic.cboFontName, stl.Font.Name)
@@ -685,9 +700,8 @@ Partial Public Class SetUpForm
         End With
     End Sub
 
-    ''' <summary>Shows the group's style as the setup holds it again.</summary>
-    Private Sub tsmiUnloadStyleInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiUnloadStyleInfo.Click
-        Dim p As String = StylePrefixOfMenu()
+    ''' <summary>Shows group p's style as the setup holds it again.</summary>
+    Friend Sub UnloadStyleInfo(ByVal p As String)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(curTemplateIdx)
         If p = "Normal" Then
             ShowStyle(p, ts.normalStyle)

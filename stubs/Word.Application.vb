@@ -109,6 +109,12 @@ Namespace Microsoft.Office.Interop.Word
             RaiseEvent Quit()
         End Sub
 
+        ''' <summary>The stand-in window became active (the user went to Word) or inactive.</summary>
+        Friend Sub WindowActiveChanged(active As Boolean)
+            If ActiveDoc Is Nothing Then Return
+            If active Then RaiseEvent WindowActivate(ActiveDoc, ActiveDoc.Window) Else RaiseEvent WindowDeactivate(ActiveDoc, ActiveDoc.Window)
+        End Sub
+
         Friend Sub SetActive(doc As Document)
             If ActiveDoc IsNot Nothing AndAlso ActiveDoc IsNot doc Then RaiseEvent WindowDeactivate(ActiveDoc, ActiveDoc.Window)
             ActiveDoc = doc
@@ -222,12 +228,13 @@ Namespace Microsoft.Office.Interop.Word
                 Return New Panes(Me)
             End Get
         End Property
-        ''' <summary>Scrolls by screens; the stand-in has no screen, the selection stays.</summary>
+        ''' <summary>Scrolls the view by screens (20 lines) or pages (50 lines); the selection stays.
+        ''' The stand-in window shows the line scrolled to at its top.</summary>
         Public Sub LargeScroll(Optional ByRef Down As Object = Nothing, Optional ByRef Up As Object = Nothing, Optional ByRef ToRight As Object = Nothing, Optional ByRef ToLeft As Object = Nothing)
-            Doc.ScrollLine += (If(Down, 0) - If(Up, 0)) * 20
+            Doc.ScrollLine = Math.Max(0, Doc.ScrollLine + (If(Down, 0) - If(Up, 0)) * 20)
         End Sub
         Public Sub PageScroll(Optional ByRef Down As Object = Nothing, Optional ByRef Up As Object = Nothing)
-            Doc.ScrollLine += (If(Down, 0) - If(Up, 0)) * 50
+            Doc.ScrollLine = Math.Max(0, Doc.ScrollLine + (If(Down, 0) - If(Up, 0)) * 50)
         End Sub
         ''' <summary>Splits the window into two panes on the main text, each with its own selection.</summary>
         Public Property Split As Boolean
@@ -291,6 +298,8 @@ Namespace Microsoft.Office.Interop.Word
             Win.PaneList.RemoveAt(i)
             Win.ActivePaneIndex = 0
             Win.View.Special = WdSpecialPane.wdPaneNone
+            Dim sel As Selection = Win.Selection
+            sel.SelectRange(sel.Story, sel.Start, sel.End)
         End Sub
     End Class
 
@@ -298,23 +307,10 @@ Namespace Microsoft.Office.Interop.Word
         Private ReadOnly win As Window
         Friend Special As WdSpecialPane = WdSpecialPane.wdPaneNone
         Private seek As WdSeekView = WdSeekView.wdSeekMainDocument
-        Private showCodes As Boolean
         Friend Sub New(win As Window)
             Me.win = win
         End Sub
         Public Property Type As WdViewType = WdViewType.wdPrintView
-
-        Public Property ShowFieldCodes As Boolean
-            Get
-                Return showCodes
-            End Get
-            Set(value As Boolean)
-                showCodes = value
-                For Each f As Field In win.Doc.AllFields()
-                    f.Shown = value
-                Next
-            End Set
-        End Property
 
         ''' <summary>Splits the window: a second pane shows the special story and becomes active.</summary>
         Public Property SplitSpecial As WdSpecialPane
@@ -340,7 +336,8 @@ Namespace Microsoft.Office.Interop.Word
         End Property
 
         ''' <summary>Moves the selection of the active pane into the story named (header or footer of the
-        ''' selection's section, endnotes, or back to the main text).</summary>
+        ''' selection's section, endnotes), or back to the main text where it was before it left
+        ''' (live, so edits elsewhere move that place too), as in Word.</summary>
         Public Property SeekView As WdSeekView
             Get
                 Return seek
@@ -351,16 +348,17 @@ Namespace Microsoft.Office.Interop.Word
                 seek = value
                 Select Case value
                     Case WdSeekView.wdSeekMainDocument
-                        Dim p As Integer = win.Doc.SectionStart(sec.Index)
-                        sel.MoveTo(win.Doc.MainStory, p, p)
+                        If sel.Story Is win.Doc.MainStory Then Return
+                        Dim back As Range = If(sel.MainRng, New Range(win.Doc.MainStory, win.Doc.SectionStart(sec.Index), win.Doc.SectionStart(sec.Index)))
+                        sel.SelectRange(win.Doc.MainStory, back.S, back.E)
                     Case WdSeekView.wdSeekCurrentPageHeader, WdSeekView.wdSeekPrimaryHeader
-                        sel.MoveTo(sec.Headers(1).Story, 0, 0)
+                        sel.SelectRange(sec.Headers(1).Story, 0, 0)
                     Case WdSeekView.wdSeekCurrentPageFooter, WdSeekView.wdSeekPrimaryFooter
-                        sel.MoveTo(sec.Footers(1).Story, 0, 0)
+                        sel.SelectRange(sec.Footers(1).Story, 0, 0)
                     Case WdSeekView.wdSeekEndnotes
-                        sel.MoveTo(win.Doc.NoteStory(True), 0, 0)
+                        sel.SelectRange(win.Doc.NoteStory(True), 0, 0)
                     Case WdSeekView.wdSeekFootnotes
-                        sel.MoveTo(win.Doc.NoteStory(False), 0, 0)
+                        sel.SelectRange(win.Doc.NoteStory(False), 0, 0)
                 End Select
             End Set
         End Property
@@ -379,7 +377,7 @@ Namespace Microsoft.Office.Interop.Word
             Dim i As Integer = hf.Section.Index + dirn
             If i < 0 OrElse i >= win.Doc.SectionList.Count Then Return
             Dim target As Section = win.Doc.SectionList(i)
-            sel.MoveTo(If(hf.IsHeader, target.Headers(1), target.Footers(1)).Story, 0, 0)
+            sel.SelectRange(If(hf.IsHeader, target.Headers(1), target.Footers(1)).Story, 0, 0)
         End Sub
     End Class
 

@@ -25,7 +25,7 @@ Namespace Microsoft.Office.Interop.Word
         Friend ScrollLine As Integer
         Friend Path As String = ""
         Private docName As String
-        Public ReadOnly Property Window As Window
+        Friend ReadOnly Property Window As Window
 
         Friend Sub New(app As Application, name As String)
             Me.App = app : docName = name

@@ -190,7 +190,6 @@ Namespace Microsoft.Office.Interop.Word
                 s = st.Insert(s, body)
                 fld = New Field(New Range(st, s, s + body.Length))
             End If
-            fld.Shown = doc.Window.View.ShowFieldCodes
             doc.FieldList.Add(fld)
             If txt IsNot Nothing Then fld.Update()
             If sel IsNot Nothing Then
@@ -246,7 +245,10 @@ Namespace Microsoft.Office.Interop.Word
                 Case "SEQ" : Return Seq(f, tok, fmt)
                 Case "REF"
                     Dim bm As Bookmark = doc.FindBookmark(If(tok.Count > 1, tok(1), ""))
-                    Return If(bm Is Nothing, ErrNoRef, Displayed(bm.Rng.St, bm.Rng.S, bm.Rng.E).TrimEnd(ChrW(13)))
+                    If bm Is Nothing Then Return ErrNoRef
+                    ' \n \r \w: the list number of the bookmark's paragraph; \t keeps only its numbers.
+                    If {"\n", "\r", "\w"}.Any(Function(w) Switch(tok, w) IsNot Nothing) Then Return doc.ListNumber(bm.Rng.St, bm.Rng.St.ParaEnd(bm.Rng.S), Switch(tok, "\t") IsNot Nothing)
+                    Return Displayed(bm.Rng.St, bm.Rng.S, bm.Rng.E).TrimEnd(ChrW(13))
                 Case "PAGEREF"
                     Dim bm As Bookmark = doc.FindBookmark(If(tok.Count > 1, tok(1), ""))
                     If bm Is Nothing Then Return ErrNoBookmark

@@ -425,6 +425,12 @@ Namespace Microsoft.Office.Interop.Word
         Friend Sub New(width As Single, height As Single)
             w0 = width : h0 = height : w = width : h = height
         End Sub
+        ''' <summary>A copy of this picture (as pasted), anchored at anchor.</summary>
+        Friend Function CopyAt(anchor As Range) As InlineShape
+            Dim c As InlineShape = CType(MemberwiseClone(), InlineShape)
+            c.Anchor = anchor
+            Return c
+        End Function
         Public Property LockAspectRatio As Microsoft.Office.Core.MsoTriState = Microsoft.Office.Core.MsoTriState.msoTrue
         ''' <summary>With the aspect ratio locked, setting one side scales the other.</summary>
         Public Property Width As Single

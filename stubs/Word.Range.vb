@@ -130,7 +130,13 @@ Namespace Microsoft.Office.Interop.Word
             If clip Is Nothing Then Throw New COMException("The clipboard is empty.")
             If E > S Then St.Remove(S, E)
             Dim infos As List(Of CharInfo) = clip.Item2.Select(Function(c) c.Clone()).ToList()
+            Dim p0 As Integer = S
             St.InsertCopy(S, clip.Item1, infos)
+            ' A pasted picture is a new picture of the copied one's size, as in Word.
+            For i As Integer = 0 To infos.Count - 1
+                Dim sh As InlineShape = TryCast(clip.Item2(i).Obj, InlineShape)
+                If sh IsNot Nothing Then infos(i).Obj = sh.CopyAt(New Range(St, p0 + i, p0 + i + 1))
+            Next
             E = S + clip.Item1.Length
         End Sub
 

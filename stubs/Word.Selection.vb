@@ -11,6 +11,7 @@ Namespace Microsoft.Office.Interop.Word
         Private pending As CharInfo          ' insertion format set on a collapsed selection
         Private pendingAt As Integer = -1
         Private activeStart As Boolean       ' True when the moving end is Start
+        Friend MainRng As Range              ' the place in the main text the selection left for another story
 
         Friend Sub New(win As Window, st As Story)
             Me.win = win
@@ -24,6 +25,7 @@ Namespace Microsoft.Office.Interop.Word
         End Property
 
         Friend Sub MoveTo(st As Story, s As Integer, e As Integer)
+            If Rng.St Is win.Doc.MainStory AndAlso st IsNot Rng.St Then MainRng = Rng
             Rng = New Range(st, s, e)
             activeStart = False
             pending = Nothing
@@ -67,6 +69,7 @@ Namespace Microsoft.Office.Interop.Word
             End Get
             Set(value As Integer)
                 Rng.Start = value
+                Changed()
             End Set
         End Property
         Public Property [End] As Integer
@@ -75,6 +78,7 @@ Namespace Microsoft.Office.Interop.Word
             End Get
             Set(value As Integer)
                 Rng.End = value
+                Changed()
             End Set
         End Property
 
@@ -126,6 +130,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Sub Collapse(Optional ByRef Direction As Object = Nothing)
             Rng.Collapse(Direction)
+            Changed()
         End Sub
 
         Public Sub [Select]()
@@ -137,13 +142,6 @@ Namespace Microsoft.Office.Interop.Word
         End Function
         Public Function MoveRight(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer
             Return MoveH(If(Unit, WdUnits.wdCharacter), If(Count Is Nothing, 1, CInt(Count)), Extend)
-        End Function
-        ''' <summary>Lines are paragraphs here (the stand-in lays out no pages).</summary>
-        Public Function MoveUp(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer
-            Return MoveV(-If(Count Is Nothing, 1, CInt(Count)), Extend)
-        End Function
-        Public Function MoveDown(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer
-            Return MoveV(If(Count Is Nothing, 1, CInt(Count)), Extend)
         End Function
 
         Public Function HomeKey(Optional ByRef Unit As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer
@@ -195,26 +193,22 @@ Namespace Microsoft.Office.Interop.Word
             Return moved
         End Function
 
-        Private Function MoveV(n As Integer, extend As Object) As Integer
+        ''' <summary>Lines are paragraphs here (the stand-in lays out no pages): up Count paragraphs,
+        ''' keeping the column.</summary>
+        Public Function MoveUp(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer
             Dim st As Story = Rng.St
-            Dim p As Integer = If(n < 0, Rng.S, Rng.E)
+            Dim p As Integer = Rng.S
             Dim col As Integer = p - st.ParaStart(p)
             Dim moved As Integer = 0
-            For i As Integer = 1 To Math.Abs(n)
+            For i As Integer = 1 To If(Count Is Nothing, 1, CInt(Count))
                 Dim ps As Integer = st.ParaStart(p)
-                If n < 0 Then
-                    If ps = 0 Then Exit For
-                    p = st.ParaStart(ps - 1)
-                Else
-                    Dim pe As Integer = st.ParaEnd(p)
-                    If pe + 1 >= st.Length Then Exit For
-                    p = pe + 1
-                End If
+                If ps = 0 Then Exit For
+                p = st.ParaStart(ps - 1)
                 moved += 1
             Next
             p = Math.Min(p + col, st.ParaEnd(p))
-            If extend IsNot Nothing AndAlso CInt(extend) = WdMovementType.wdExtend Then
-                If n < 0 Then Rng.S = Math.Min(p, Rng.S) Else Rng.E = Math.Max(p, Rng.E)
+            If Extend IsNot Nothing AndAlso CInt(Extend) = WdMovementType.wdExtend Then
+                Rng.S = Math.Min(p, Rng.S)
             Else
                 Rng.S = p : Rng.E = p
             End If

@@ -7,21 +7,25 @@ Namespace Microsoft.Office.Interop.Word
         Inherits Form
         Private ReadOnly app As Application
         Private ReadOnly box As New TextBox With {.Multiline = True, .Dock = DockStyle.Fill, .ScrollBars = ScrollBars.Both, .HideSelection = False, .AcceptsTab = True, .Font = New Drawing.Font(FontFamily.GenericSansSerif, 11)}
-        Private ReadOnly bar As New ToolStrip()
+        Private ReadOnly bar As New MenuStrip()
         Private syncing As Boolean
         Private lastText, lastSel As String
+        Private lastScroll As Integer
 
         Friend Sub New(app As Application)
             Me.app = app
             Text = "Word"
             Size = New Size(800, 600)
-            bar.Items.Add("打开", Nothing, AddressOf OpenFile)
-            bar.Items.Add("保存", Nothing, AddressOf SaveFile)
+            Dim fileMenu As New ToolStripMenuItem("文件")
+            fileMenu.DropDownItems.Add("打开...", Nothing, AddressOf OpenFile)
+            fileMenu.DropDownItems.Add("另存为...", Nothing, AddressOf SaveFile)
+            bar.Items.Add(fileMenu)
             Controls.Add(box) : Controls.Add(bar)
             AddHandler box.TextChanged, AddressOf BoxEdited
             AddHandler box.MouseUp, Sub() BoxSelected()
             AddHandler box.KeyUp, Sub() BoxSelected()
-            AddHandler Activated, Sub() If app.ActiveDoc IsNot Nothing Then app.Activate()
+            AddHandler Activated, Sub() app.WindowActiveChanged(True)
+            AddHandler Deactivate, Sub() app.WindowActiveChanged(False)
             Dim t As New Timer With {.Interval = 300, .Enabled = True}
             AddHandler t.Tick, Sub() Refresh2()
             Refresh2()
@@ -37,50 +41,65 @@ Namespace Microsoft.Office.Interop.Word
         Private Sub Refresh2()
             Dim doc As Document = app.ActiveDoc
             If doc Is Nothing Then Return
+            Text = doc.Name & " - Word"
             Dim st As Story = doc.MainStory
             Dim t As String = Shown(st.Text(0, st.Length))
             Dim sel As Selection = doc.Window.Selection
             Dim selNow As String = If(sel.Story Is st, sel.Start & "," & sel.End, "")
-            If t = lastText AndAlso selNow = lastSel Then Return
+            If t = lastText AndAlso selNow = lastSel AndAlso doc.ScrollLine = lastScroll Then Return
             syncing = True
             If box.Text <> t Then box.Text = t
             If selNow <> "" Then
                 Dim s As Integer = Shown(st.Text(0, sel.Start)).Length
                 box.Select(s, Shown(st.Text(sel.Start, sel.End)).Length)
             End If
+            If doc.ScrollLine <> lastScroll Then
+                ' Scrolled by the program (Window.LargeScroll, PageScroll): the box shows that line,
+                ' and its caret, which a text box keeps in view, goes there too.
+                box.Select(box.GetFirstCharIndexFromLine(Math.Min(doc.ScrollLine, box.Lines.Length - 1)), 0)
+                box.ScrollToCaret()
+                lastScroll = doc.ScrollLine
+            End If
             lastText = t : lastSel = selNow
             syncing = False
-            Text = doc.Name & " - Word"
         End Sub
 
-        ''' <summary>Maps a text box position back to a story position (CR LF is one paragraph mark).</summary>
-        Private Function ToStory(p As Integer) As Integer
-            Return box.Text.Substring(0, Math.Min(p, box.Text.Length)).Replace(vbCrLf, vbCr).Length
+        ''' <summary>Maps a position in shown text back to a story position (CR LF is one mark).</summary>
+        Private Shared Function ToStory(t As String, p As Integer) As Integer
+            Return t.Substring(0, Math.Min(p, t.Length)).Replace(vbCrLf, vbCr).Length
         End Function
 
+        ''' <summary>The user's selection becomes Word's Selection (raising WindowSelectionChange when it moved).</summary>
         Private Sub BoxSelected()
             Dim doc As Document = app.ActiveDoc
             If syncing OrElse doc Is Nothing Then Return
             Dim sel As Selection = doc.Window.Selection
-            sel.SelectRange(doc.MainStory, ToStory(box.SelectionStart), ToStory(box.SelectionStart + box.SelectionLength))
-            lastText = Shown(doc.MainStory.Text(0, doc.MainStory.Length)) : lastSel = sel.Start & "," & sel.End
+            ' SelectedText, not SelectionLength: Mono counts a line break in SelectionLength twice.
+            Dim s As Integer = ToStory(box.Text, box.SelectionStart), e As Integer = ToStory(box.Text, box.SelectionStart + box.SelectedText.Length)
+            If sel.Story IsNot doc.MainStory OrElse sel.Start <> s OrElse sel.End <> e Then sel.SelectRange(doc.MainStory, s, e)
+            lastSel = sel.Start & "," & sel.End
         End Sub
 
-        ''' <summary>Applies the user's edit: the changed middle part of the text replaces the old one.</summary>
+        ''' <summary>Applies the user's edit: the changed middle part of the shown text replaces the same
+        ''' part of the story; a line break typed is a paragraph mark.</summary>
         Private Sub BoxEdited(sender As Object, e As EventArgs)
             Dim doc As Document = app.ActiveDoc
-            If syncing OrElse doc Is Nothing Then Return
-            Dim st As Story = doc.MainStory
-            Dim oldT As String = st.Text(0, st.Length - 1)
-            Dim newT As String = box.Text.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
-            If newT.EndsWith(vbCr) Then newT = newT.Substring(0, newT.Length - 1)
+            If syncing OrElse doc Is Nothing OrElse lastText Is Nothing Then Return
+            Dim oldT As String = lastText, newT As String = box.Text
             Dim a As Integer = 0
             While a < oldT.Length AndAlso a < newT.Length AndAlso oldT(a) = newT(a) : a += 1 : End While
             Dim b As Integer = 0
             While b < oldT.Length - a AndAlso b < newT.Length - a AndAlso oldT(oldT.Length - 1 - b) = newT(newT.Length - 1 - b) : b += 1 : End While
-            st.Remove(a, oldT.Length - b)
-            st.Insert(a, newT.Substring(a, newT.Length - b - a))
+            ' A line break (CR LF) is changed whole, never half.
+            If a > 0 AndAlso oldT(a - 1) = vbCr Then a -= 1
+            If b > 0 AndAlso oldT(oldT.Length - b) = vbLf Then b -= 1
+            Dim st As Story = doc.MainStory
+            Dim p As Integer = ToStory(oldT, a)
+            st.Remove(p, ToStory(oldT, oldT.Length - b))
+            st.Insert(p, newT.Substring(a, newT.Length - b - a).Replace(vbCrLf, vbCr).Replace(vbLf, vbCr))
             BoxSelected()
+            lastText = Nothing
+            Refresh2()
         End Sub
 
         Private Sub OpenFile(sender As Object, e As EventArgs)
@@ -91,7 +110,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Private Sub SaveFile(sender As Object, e As EventArgs)
             If app.ActiveDoc Is Nothing Then Return
-            Using dlg As New SaveFileDialog With {.FileName = app.ActiveDoc.Name}
+            Using dlg As New SaveFileDialog With {.FileName = app.ActiveDoc.Name, .InitialDirectory = app.ActiveDoc.Path}
                 If dlg.ShowDialog(Me) = DialogResult.OK Then app.ActiveDoc.SaveAs2(dlg.FileName)
             End Using
         End Sub

@@ -3,6 +3,8 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build -nologo -v q tests/ThesesAssistDrawerWord.Tests.vbproj
+# The web server stand-in, which the licence tests start on a free port of 127.0.0.1.
+dotnet build -nologo -v q stubs/TadServer/TadServer.vbproj
 pkgs=$(dotnet nuget locals global-packages --list | sed 's/^[^:]*: *//')
 export MONO_IOMAP=all
 # A fresh home, so the program's settings (mru.dat) start as on a first start.
