@@ -551,9 +551,9 @@ Partial Public Class MainForm
     Friend Sub RegHooksAndHotKeys()
 
         ' The keyboard hook is needed only for the wheel or the pop-up drawer. The mouse hook is
-        ' needed for any of the five mouse features.
+        ' needed for any of the six mouse features.
         If PlanetWheelOn Or PopUpDrawer Then InstallKeyboardHook()
-        If AutoInsertRef OrElse PlanetWheelOn OrElse PopUpDrawer OrElse AdjustPicViaMW OrElse ScrollDocViaMW Then InstallMouseHook()
+        If AutoInsertRef OrElse PlanetWheelOn OrElse PopUpDrawer OrElse AdjustPicViaMW OrElse ScrollDocViaMW OrElse AutoPopRefTypeOptions Then InstallMouseHook()
         If RegSCKeys Then RegisterHotKeys()
 
     End Sub ' RegHooksAndHotKeys

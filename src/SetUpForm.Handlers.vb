@@ -931,7 +931,7 @@ Partial Public Class SetUpForm
     ''' <summary>The settings the hooks and hot keys depend on (MainForm.RegHooksAndHotKeys).</summary>
     Private Shared Function HookSettings() As String
         With My.Forms.MainForm
-            Return String.Join("|", .PlanetWheelOn, .PopUpDrawer, .AutoInsertRef, .AdjustPicViaMW, .ScrollDocViaMW, .RegSCKeys,
+            Return String.Join("|", .PlanetWheelOn, .PopUpDrawer, .AutoInsertRef, .AdjustPicViaMW, .ScrollDocViaMW, .AutoPopRefTypeOptions, .RegSCKeys,
                                .SCKeysForBtns.scQuickCap, .SCKeysForBtns.scFigCap, .SCKeysForBtns.scTabCap, .SCKeysForBtns.scEquCap,
                                .SCKeysForBtns.scRecordRef, .SCKeysForBtns.scInsertRef, .SCKeysForBtns.scEditRefs,
                                .SCKeysForBtns.scRecordLoc, .SCKeysForBtns.scInsertFootNote)

@@ -104,7 +104,7 @@ Public Class ShareFigCapForm
                     tbl.Range.Cells.VerticalAlignment = Word.WdCellVerticalAlignment.wdCellAlignVerticalCenter
 
                     ' Each picture is cut into the next cell, row by row, no wider than 0.9 of a cell.
-                    Dim cell As Word.Cell = tbl.Range.Cells(1)
+                    Dim cell As Word.Cell = tbl.Cell(1, 1)
                     Dim maxFigWidth As Single = cell.Width * 0.9
                     For Each fig As Word.InlineShape In MainForm.InlineShapes4MultiFigCap
                         fig.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue

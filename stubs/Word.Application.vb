@@ -352,9 +352,9 @@ Namespace Microsoft.Office.Interop.Word
                         Dim back As Range = If(sel.MainRng, New Range(win.Doc.MainStory, win.Doc.SectionStart(sec.Index), win.Doc.SectionStart(sec.Index)))
                         sel.SelectRange(win.Doc.MainStory, back.S, back.E)
                     Case WdSeekView.wdSeekCurrentPageHeader, WdSeekView.wdSeekPrimaryHeader
-                        sel.SelectRange(sec.Headers(1).Story, 0, 0)
+                        sel.SelectRange(sec.Headers(1).Story, 0, 0, sec.Headers(1))
                     Case WdSeekView.wdSeekCurrentPageFooter, WdSeekView.wdSeekPrimaryFooter
-                        sel.SelectRange(sec.Footers(1).Story, 0, 0)
+                        sel.SelectRange(sec.Footers(1).Story, 0, 0, sec.Footers(1))
                     Case WdSeekView.wdSeekEndnotes
                         sel.SelectRange(win.Doc.NoteStory(True), 0, 0)
                     Case WdSeekView.wdSeekFootnotes
@@ -372,12 +372,13 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
         Private Sub StepHeaderFooter(dirn As Integer)
             Dim sel As Selection = win.Selection
-            Dim hf As HeaderFooter = TryCast(sel.Story.Owner, HeaderFooter)
+            Dim hf As HeaderFooter = sel.HF
             If hf Is Nothing Then Return
             Dim i As Integer = hf.Section.Index + dirn
             If i < 0 OrElse i >= win.Doc.SectionList.Count Then Return
             Dim target As Section = win.Doc.SectionList(i)
-            sel.SelectRange(If(hf.IsHeader, target.Headers(1), target.Footers(1)).Story, 0, 0)
+            Dim th As HeaderFooter = If(hf.IsHeader, target.Headers(1), target.Footers(1))
+            sel.SelectRange(th.Story, 0, 0, th)
         End Sub
     End Class
 

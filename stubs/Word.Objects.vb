@@ -150,7 +150,8 @@ Namespace Microsoft.Office.Interop.Word
                 Return own
             End Get
         End Property
-        ''' <summary>Unlinking keeps a copy of the previous section's text, as in Word.</summary>
+        ''' <summary>Unlinking keeps a copy of the previous section's text, as in Word; a selection in
+        ''' this header or footer stays in it, now in its own text.</summary>
         Public Property LinkToPrevious As Boolean
             Get
                 Return link AndAlso PreviousOne() IsNot Nothing
@@ -161,6 +162,8 @@ Namespace Microsoft.Office.Interop.Word
                     link = False
                     Dim st As Story = Story
                     If st.Length = 1 AndAlso src.Length > 1 Then st.InsertCopy(0, src.Text(0, src.Length - 1), src.CopyInfos(0, src.Length - 1))
+                    Dim sel As Selection = Section.Doc.Window.Selection
+                    If sel.HF Is Me AndAlso sel.Story Is src Then sel.MoveTo(st, sel.Start, sel.End, Me)
                 End If
                 link = value
             End Set

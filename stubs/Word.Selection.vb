@@ -12,6 +12,7 @@ Namespace Microsoft.Office.Interop.Word
         Private pendingAt As Integer = -1
         Private activeStart As Boolean       ' True when the moving end is Start
         Friend MainRng As Range              ' the place in the main text the selection left for another story
+        Friend HF As HeaderFooter            ' the header or footer it is in (showing the previous section's text while linked)
 
         Friend Sub New(win As Window, st As Story)
             Me.win = win
@@ -24,16 +25,17 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Friend Sub MoveTo(st As Story, s As Integer, e As Integer)
+        Friend Sub MoveTo(st As Story, s As Integer, e As Integer, Optional hf As HeaderFooter = Nothing)
             If Rng.St Is win.Doc.MainStory AndAlso st IsNot Rng.St Then MainRng = Rng
+            Me.HF = If(hf, If(st Is Rng.St, Me.HF, TryCast(st.Owner, HeaderFooter)))
             Rng = New Range(st, s, e)
             activeStart = False
             pending = Nothing
         End Sub
 
         ''' <summary>Sets the selection and reports it as a selection change.</summary>
-        Friend Sub SelectRange(st As Story, s As Integer, e As Integer)
-            MoveTo(st, s, e)
+        Friend Sub SelectRange(st As Story, s As Integer, e As Integer, Optional hf As HeaderFooter = Nothing)
+            MoveTo(st, s, e, hf)
             Changed()
         End Sub
 
@@ -338,9 +340,8 @@ Namespace Microsoft.Office.Interop.Word
         ''' <summary>The header or footer the selection is in; an error in other stories, as in Word.</summary>
         Public ReadOnly Property HeaderFooter As HeaderFooter
             Get
-                Dim hf As HeaderFooter = TryCast(Rng.St.Owner, HeaderFooter)
-                If hf Is Nothing Then Throw New COMException("This is not a valid action for the current selection (not in a header or footer).")
-                Return hf
+                If HF Is Nothing Then Throw New COMException("This is not a valid action for the current selection (not in a header or footer).")
+                Return HF
             End Get
         End Property
         Public Function Previous(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Range
@@ -351,8 +352,7 @@ Namespace Microsoft.Office.Interop.Word
         End Function
 
         Friend Function SectionObj() As Section
-            Dim hf As HeaderFooter = TryCast(Rng.St.Owner, HeaderFooter)
-            If hf IsNot Nothing Then Return hf.Section
+            If HF IsNot Nothing Then Return HF.Section
             If Rng.St Is win.Doc.MainStory Then Return win.Doc.SectionList(win.Doc.SectionIndexAt(Rng.S))
             Return win.Doc.SectionList(0)
         End Function

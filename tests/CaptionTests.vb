@@ -204,8 +204,8 @@ Public Class CaptionTests
         ClickLater(Sub() item.PerformClick())
         Dim dlg = WaitForm(Of T)()
         Assert.NotNull(dlg)
-        Ui.Run(Sub() ok(dlg).PerformClick())
-        Ui.Pump()
+        ClickLater(Sub() ok(dlg).PerformClick())
+        Ui.Pump(1000)
         Return doc
     End Function
 
