@@ -171,7 +171,7 @@ Public Class Mru
                             New XElement("LeftModi", s.leftModi), New XElement("RightModi", s.rightModi))
     End Function
 
-    Private Shared Function TemplateSetupToXElem(ByVal ts As TemplateSetup) As XElement
+    Friend Shared Function TemplateSetupToXElem(ByVal ts As TemplateSetup) As XElement
         Dim headings = {ts.heading1Style, ts.heading2Style, ts.heading3Style, ts.heading4Style, ts.heading5Style,
                         ts.heading6Style, ts.heading7Style, ts.heading8Style, ts.heading9Style}
         Return New XElement("TemplateSetup", New XAttribute("Caption", ts.caption),

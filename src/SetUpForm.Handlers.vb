@@ -18,9 +18,6 @@ Partial Public Class SetUpForm
     ''' <summary>MainForm.ImportFigSize writes PicSize itself; Cancel puts it back.</summary>
     Private picSizeAtOpen As ModTypeDef.PictureSize
 
-    ''' <summary>The characters the items of comboTrailingChars and comboTrailingChar4CapLbl name.</summary>
-    Private ReadOnly trailingChars() As String = {vbTab, " "}
-    Private ReadOnly trailingChars4CapLbl() As String = {" "}
     ''' <summary>Bookmark name prefixes of the kinds cboBookMarks lists (see MainForm's RecordRef).</summary>
     Private ReadOnly tadBmPrefixes() As String = {"_TadCap", "_TadHea", "_TadItm", "_TadPag"}
     ''' <summary>The size of MainForm's planet wheel form; the preview is drawn to this scale.</summary>
@@ -92,15 +89,6 @@ Partial Public Class SetUpForm
         cbo.Text = text
     End Sub
 
-    Private Shared Sub ShowTrailingChar(ByVal cbo As ComboBox, ByVal chars() As String, ByVal value As String)
-        Dim idx As Integer = Array.IndexOf(chars, value)
-        If idx >= 0 Then cbo.SelectedIndex = idx Else cbo.Text = value
-    End Sub
-
-    Private Shared Function GetTrailingChar(ByVal cbo As ComboBox, ByVal chars() As String) As String
-        If cbo.SelectedIndex >= 0 Then Return chars(cbo.SelectedIndex)
-        Return cbo.Text
-    End Function
 #End Region
 
 #Region "Tab page 1: general settings and captions"
@@ -133,8 +121,8 @@ Partial Public Class SetUpForm
             cboLanguageSelect.SelectedIndex = If(.enVersion, 2, 0)
             chkAutoCaption.Checked = .AutoCaption
             chkChapNumLegal.Checked = .ChapNumLegal
-            ShowTrailingChar(comboTrailingChars, trailingChars, .TrailingChar)
-            ShowTrailingChar(comboTrailingChar4CapLbl, trailingChars4CapLbl, .TrailingChar4CapLbl)
+            ShowComboText(comboTrailingChars, .TrailingChar)
+            ShowComboText(comboTrailingChar4CapLbl, .TrailingChar4CapLbl)
             cboNumberStyle.Text = .NumberStyle
             cboNumberRule.SelectedIndex = .NumberRule
             nudFnSBV.Value = .FnSBV
@@ -617,9 +605,7 @@ Partial Public Class SetUpForm
     ''' <summary>Writes the setup shown as its TemplateSetup element of mru.dat.</summary>
     Friend Sub ExportTemplateSetup(ByVal fileName As String)
         StoreTemplateSetup(curTemplateIdx)
-        ' Mru keeps the writer of that element private (see the report of issue 8).
-        Dim toXElem As Reflection.MethodInfo = GetType(Mru).GetMethod("TemplateSetupToXElem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        CType(toXElem.Invoke(Nothing, {ThesisTemplateSetups(curTemplateIdx)}), XElement).Save(fileName)
+        Mru.TemplateSetupToXElem(ThesisTemplateSetups(curTemplateIdx)).Save(fileName)
     End Sub
 
     ''' <summary>Adds and shows the setup of a file ExportTemplateSetup wrote, read as mru.dat's setups are.</summary>
@@ -958,8 +944,8 @@ Partial Public Class SetUpForm
             .PaperModify = chkPaperModify.Checked
             .AutoCaption = chkAutoCaption.Checked
             .ChapNumLegal = chkChapNumLegal.Checked
-            .TrailingChar = GetTrailingChar(comboTrailingChars, trailingChars)
-            .TrailingChar4CapLbl = GetTrailingChar(comboTrailingChar4CapLbl, trailingChars4CapLbl)
+            .TrailingChar = comboTrailingChars.Text
+            .TrailingChar4CapLbl = comboTrailingChar4CapLbl.Text
             .NumberStyle = cboNumberStyle.Text
             .NumberRule = cboNumberRule.SelectedIndex
             .FnSBV = nudFnSBV.Value

@@ -225,7 +225,8 @@ Namespace Microsoft.Office.Interop.Word
         Public ReadOnly Property Cells As Cells
             Get
                 Dim t As Table = Tables(1)
-                Return New Cells(t.CellList().Where(Function(c) c.Range.S < Math.Max(E, S + 1) AndAlso c.Range.E > S).ToList())
+                ' A cell runs up to and with its cell mark, so an empty cell counts too.
+                Return New Cells(t.CellList().Where(Function(c) c.Range.S < Math.Max(E, S + 1) AndAlso c.Range.E + 1 > S).ToList())
             End Get
         End Property
         Public ReadOnly Property OMaths As OMaths

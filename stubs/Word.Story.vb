@@ -151,9 +151,12 @@ Namespace Microsoft.Office.Interop.Word
             Doc.TextChanged(Me, pos, s.Length, 0)
         End Sub
 
+        ''' <summary>Moves the live ranges past text inserted at pos. A collapsed range at pos stays in
+        ''' front of it, as in Word; a window's selection (the caret) goes after it.</summary>
         Private Sub Shift(pos As Integer, n As Integer, keep As Range)
             For Each r As Range In LiveRanges()
                 If r Is keep Then Continue For
+                If r.S = pos AndAlso r.E = pos AndAlso Not Doc.Window.PaneList.Any(Function(p) p.Selection.Rng Is r) Then Continue For
                 If r.S >= pos Then r.S += n
                 If r.E > pos Then r.E += n
                 If r.E < r.S Then r.E = r.S
