@@ -578,6 +578,7 @@ Namespace Microsoft.Office.Interop.Word
 
     Public Class Table
         Friend ReadOnly Whole As Range
+        Private ReadOnly head As Range       ' collapsed at the table's start: text put in the first cell goes after it
         Friend ReadOnly Rows, Cols As Integer
         Private ReadOnly borderMap As New Dictionary(Of Integer, Integer())
         Friend ReadOnly VAlign As New Dictionary(Of Integer, Integer)
@@ -590,6 +591,7 @@ Namespace Microsoft.Office.Interop.Word
         Public Property Spacing As Single
         Friend Sub New(whole As Range, rows As Integer, cols As Integer)
             Me.Whole = whole : Me.Rows = rows : Me.Cols = cols
+            head = New Range(whole.St, whole.S, whole.S)
         End Sub
         Public ReadOnly Property Range As Range
             Get
@@ -602,9 +604,8 @@ Namespace Microsoft.Office.Interop.Word
                 Return New Borders(Function() {borderMap})
             End Get
         End Property
-        ''' <summary>Positions of the cell and row marks, in order. Text typed into the empty first cell
-        ''' lands at the table's start, so the start is found again from the marks: the table begins
-        ''' at the start of its first cell's paragraph.</summary>
+        ''' <summary>Positions of the cell and row marks, in order. Text put into the empty first cell
+        ''' lands at the table's start, so the start is taken again from the collapsed head range.</summary>
         Friend Function Marks() As List(Of Integer)
             Dim l As New List(Of Integer)
             Dim i As Integer = Whole.E - 1
@@ -612,7 +613,7 @@ Namespace Microsoft.Office.Interop.Word
                 If Whole.St.Txt(i) = ChrW(7) Then l.Insert(0, i)
                 i -= 1
             End While
-            Whole.S = Whole.St.ParaStart(l(0))
+            Whole.S = head.S
             Return l
         End Function
         Friend Function CellList() As List(Of Cell)
@@ -688,7 +689,6 @@ Namespace Microsoft.Office.Interop.Word
                 Dim m As List(Of Integer) = tbl.Marks()
                 Dim k As Integer = Key
                 Dim s As Integer = If(k = 0, tbl.Whole.S, m(k - 1) + 1)
-                If k = 0 Then s = tbl.Whole.St.ParaStart(m(0))
                 Return New Range(tbl.Whole.St, s, m(k))
             End Get
         End Property

@@ -64,8 +64,12 @@ Public Class CaptionTests
         Return Ui.Run(Function() doc.Range().Paragraphs(n).Range)
     End Function
 
+    ''' <summary>Clicks a menu item as the open menu offers it (its drop-down check may have left it disabled).</summary>
     Private Sub Click(item As ToolStripItem)
-        Ui.Run(Sub() item.PerformClick())
+        Ui.Run(Sub()
+                   item.Enabled = True
+                   item.PerformClick()
+               End Sub)
     End Sub
 
     ''' <summary>Starts a click that opens a modal window, as the user's click would, and returns.</summary>
@@ -201,7 +205,10 @@ Public Class CaptionTests
     Private Function OpenMultiFigForm(Of T As Form)(item As ToolStripItem, ok As Func(Of T, Button)) As Word.Document
         Dim doc = NewDoc("标题 1|绪论", "正文|前文", "@", "@", "正文|后文")
         Ui.Run(Sub() doc.Range(doc.Range().Paragraphs(3).Range.Start, doc.Range().Paragraphs(4).Range.End - 1).Select())
-        ClickLater(Sub() item.PerformClick())
+        ClickLater(Sub()
+                       item.Enabled = True
+                       item.PerformClick()
+                   End Sub)
         Dim dlg = WaitForm(Of T)()
         Assert.NotNull(dlg)
         ClickLater(Sub() ok(dlg).PerformClick())

@@ -52,6 +52,13 @@ Public Class FunctionMenuTests
         Ui.Pump()
     End Sub
 
+    ''' <summary>Opens and closes the function menu, open in every way to repeat a command: its Opening
+    ''' enables the recently and frequently used items that hold a drop-down.</summary>
+    Private Shared Sub ShowFunctionMenu()
+        Ui.Run(Sub() Ui.Main.cmsFunctions.Show(0, 0))
+        Ui.Run(Sub() Ui.Main.cmsFunctions.Close())
+    End Sub
+
     Private Shared Function Picture(w As Integer, h As Integer) As String
         Dim p As String = IO.Path.Combine(IO.Path.GetTempPath(), "fm_" & w & "x" & h & ".png")
         Using b As New Drawing.Bitmap(w, h) : b.Save(p, Drawing.Imaging.ImageFormat.Png) : End Using
@@ -235,8 +242,13 @@ Public Class FunctionMenuTests
     Public Sub HeadingSwitchFollowsRecordedHeading()
         Dim f = Ui.Main
         Dim d = NewDoc("标题 1|One", "a")
-        Ui.Run(Sub() d.Bookmarks.Add("_TadHea7", d.Range(0, 3)))
-        ' The switch is offered only once a heading is the recorded reference.
+        ' The switch is offered only once a heading is the recorded reference, not after a page reference.
+        Ui.Run(Sub()
+                   d.Bookmarks.Add("_TadHea7", d.Range(0, 3))
+                   d.Range(4, 4).Select()
+                   f.btnRecordRef.PerformClick()
+                   d.Range(0, 0).Select()
+               End Sub)
         Open(f.tsmiFields)
         Assert.False(Ui.Run(Function() f.tsmiHeaderHeadingSwitch.Enabled))
         Ui.Run(Sub() f.btnRecordRef.PerformClick())
@@ -311,12 +323,14 @@ Public Class FunctionMenuTests
         Click(f.tsmiTopLine)
         Assert.Same(Ui.Run(Function() f.tsmiPara.DropDown), Ui.Run(Function() f.tsmiRecentlyUsed.DropDown))
         Assert.Equal(Word.WdLineStyle.wdLineStyleSingle, topLine())
+        ShowFunctionMenu()
         Ui.Run(Sub() f.timerExecuteRecentCmd.Start())
         Ui.Pump()
         Assert.Equal(Word.WdLineStyle.wdLineStyleNone, topLine())
         Click(f.tsmiTopLine)
         Click(f.tsmiTopLine)
         Assert.Same(Ui.Run(Function() f.tsmiPara.DropDown), Ui.Run(Function() f.tsmiFrequentlyUsed.DropDown))
+        ShowFunctionMenu()
         Ui.Run(Sub() f.tsmiFrequentlyUsed.PerformClick())
         Assert.Equal(Word.WdLineStyle.wdLineStyleSingle, topLine())
     End Sub

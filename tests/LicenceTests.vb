@@ -66,6 +66,8 @@ Public Class LicenceTests
 
     Private ReadOnly srv As TadServerFixture
     Private ReadOnly f As MainForm = Ui.Main
+    ' Message boxes open before the test (left by others) are not this test's to answer.
+    Private ReadOnly seen As List(Of Form) = Ui.Run(Function() Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList())
 
     Public Sub New(srv As TadServerFixture)
         Me.srv = srv
@@ -83,15 +85,16 @@ Public Class LicenceTests
         Dim mb As Form = Nothing
         Do Until mb IsNot Nothing OrElse DateTime.Now > until
             Thread.Sleep(50)
-            mb = Ui.Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm"))
+            mb = Ui.Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso Not seen.Contains(x)))
         Loop
+        seen.Add(mb)
         Assert.NotNull(mb)
         Dim n = Ui.Run(Function()
                            Dim buttons = mb.Controls.OfType(Of Button)().ToList()
                            If button Is Nothing Then mb.Close() Else buttons.First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
                            Return buttons.Count
                        End Function)
-        Do While Ui.Run(Function() Application.OpenForms.Cast(Of Form)().Contains(mb))
+        Do While Ui.Run(Function() Application.OpenForms.Cast(Of Form)().Contains(mb)) AndAlso DateTime.Now < until
             Ui.Pump(50)
         Loop
         Ui.Pump(100)

@@ -290,6 +290,7 @@ Public Class ReferenceTests
                              Dim t As Type = GetType(MainForm)
                              Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
                              t.GetField("prevRng", flags).SetValue(f, f.wdObj.Selection.Range)
+                             f.tsmiNavSelect.Enabled = True ' as a registered copy's drop-down leaves it
                              f.tsmiNavSelect.PerformClick()
                              t.GetField("isKeyDown", flags).SetValue(f, True)
                              t.GetField("isShiftDown", flags).SetValue(f, True)
