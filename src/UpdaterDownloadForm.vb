@@ -45,10 +45,14 @@ Public Class UpdaterDownloadForm
     End Sub
 
     Private Sub wc_DownloadProgressChanged(sender As Object, e As DownloadProgressChangedEventArgs) Handles wc.DownloadProgressChanged
+        ' WebClient raises its events on a pool thread when the thread that started it has no
+        ' Windows Forms context at that moment; the form is then updated on its own thread.
+        If InvokeRequired Then BeginInvoke(New DownloadProgressChangedEventHandler(AddressOf wc_DownloadProgressChanged), sender, e) : Return
         prgsBar.Value = e.ProgressPercentage
     End Sub
 
     Private Sub wc_DownloadFileCompleted(sender As Object, e As AsyncCompletedEventArgs) Handles wc.DownloadFileCompleted
+        If InvokeRequired Then BeginInvoke(New AsyncCompletedEventHandler(AddressOf wc_DownloadFileCompleted), sender, e) : Return
         If e.Cancelled Then Return
         If e.Error IsNot Nothing Then
             MessageBox.Show("更新程序下载失败：" & vbCrLf & e.Error.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -89,11 +89,11 @@ Public Class LicenceTests
         Loop
         seen.Add(mb)
         Assert.NotNull(mb)
-        Dim n = Ui.Run(Function()
-                           Dim buttons = mb.Controls.OfType(Of Button)().ToList()
-                           If button Is Nothing Then mb.Close() Else buttons.First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
-                           Return buttons.Count
-                       End Function)
+        Dim n = Ui.Run(Function() mb.Controls.OfType(Of Button)().Count())
+        ' Answered on the box's own thread: the download's completion may show it from another one.
+        mb.BeginInvoke(New Action(Sub()
+                                      If button Is Nothing Then mb.Close() Else mb.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                                  End Sub))
         Do While Ui.Run(Function() Application.OpenForms.Cast(Of Form)().Contains(mb)) AndAlso DateTime.Now < until
             Ui.Pump(50)
         Loop
