@@ -19,6 +19,9 @@ Public Module Ui
                                 Application.Run()
                             End Sub)
         t.IsBackground = True
+        ' The program never closes during a run, so its tray icon is finalized at exit on the
+        ' finalizer thread; the program's own code may have left cross-thread checking on.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Control.CheckForIllegalCrossThreadCalls = False
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         ready.WaitOne()
@@ -35,13 +38,14 @@ Public Module Ui
         ctx.Invoke(a)
     End Sub
 
-    ''' <summary>Lets the UI thread handle what is pending (timers, BeginInvoke, Shown).</summary>
+    ''' <summary>
+    ''' Lets the UI thread's message loop handle what is pending (timers, BeginInvoke, Shown), then
+    ''' waits until it is free again. DoEvents is not called from here: what it dispatches may open
+    ''' a modal box that this call would then wait on.
+    ''' </summary>
     Public Sub Pump(Optional ms As Integer = 300)
-        Dim until = DateTime.Now.AddMilliseconds(ms)
-        Do While DateTime.Now < until
-            Run(Sub() Application.DoEvents())
-            Thread.Sleep(20)
-        Loop
+        Thread.Sleep(ms)
+        Run(Function() True)
     End Sub
 
     ''' <summary>Closes every open form of type T (a modal dialog returns from ShowDialog).</summary>

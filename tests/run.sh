@@ -15,7 +15,7 @@ cp -n "$pkgs"/xunit.runner.console/2.9.3/tools/net48/* "$bin"/
 out=$(mktemp)
 set +e
 # A test left waiting on a dialog must not hold CI: the whole run is bounded.
-timeout 1200 xvfb-run -a mono "$bin/xunit.console.exe" "$bin/ThesesAssistDrawerWord.Tests.dll" -noappdomain -parallel none "$@" 2>&1 | tee "$out"
+timeout 1200 xvfb-run -a mono "$bin/xunit.console.exe" "$bin/ThesesAssistDrawerWord.Tests.dll" -noappdomain -parallel none -verbose "$@" 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 set -e
 total=$(grep -oP 'Total: \K[0-9]+' "$out" | tail -1 || true)
