@@ -239,7 +239,8 @@ Namespace Microsoft.Office.Interop.Word
         End Property
     End Class
 
-    Public Class Footnote
+    ''' <summary>What a footnote and an endnote share: the reference mark and the note text.</summary>
+    Public MustInherit Class NoteBase
         Implements INote
         Friend ReadOnly Core As NoteCore
         Friend Sub New(core As NoteCore)
@@ -260,25 +261,18 @@ Namespace Microsoft.Office.Interop.Word
         End Function
     End Class
 
-    Public Class Endnote
-        Implements INote
-        Friend ReadOnly Core As NoteCore
+    Public Class Footnote
+        Inherits NoteBase
         Friend Sub New(core As NoteCore)
-            Me.Core = core
+            MyBase.New(core)
         End Sub
-        Public ReadOnly Property Reference As Range
-            Get
-                Return Core.Reference.Dup()
-            End Get
-        End Property
-        Public ReadOnly Property Range As Range
-            Get
-                Return Core.TextRange
-            End Get
-        End Property
-        Private Function RefGone() As Boolean Implements INote.RefGone
-            Return Core.Gone()
-        End Function
+    End Class
+
+    Public Class Endnote
+        Inherits NoteBase
+        Friend Sub New(core As NoteCore)
+            MyBase.New(core)
+        End Sub
     End Class
 
     Public Class Footnotes
