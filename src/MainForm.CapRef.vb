@@ -160,14 +160,18 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Types the caption at position p, last part first so that every part goes in at p:
     ''' label, chapter number and separator, SEQ number, then the trailing text. The SEQ identifier
-    ''' is the label with "_nol", or "_apx" in the appendix, as the chapter reset fields use.
+    ''' is the label with "_nol", or "_apx" in the appendix, as the chapter reset fields use. Those
+    ''' fields serve a renamed chapter style only; under the built-in heading the number restarts
+    ''' by itself after each chapter heading (Word's \s switch).
     ''' </summary>
     Private Sub FillCaption(ByVal p As Integer, ByVal pars As ModTypeDef.CaptionParams, ByVal leftModi As String, ByVal rightModi As String, ByVal trailing As String)
         Dim doc As Word.Document = wdObj.ActiveDocument
         Dim apx As Boolean = IsInAppendix(doc.Range(p, p))
+        Dim chap As Boolean = pars.chapterLevel >= 0 AndAlso pars.chapterLevel <= 8
+        Dim restart As String = If(chap AndAlso Not apx AndAlso snHeadingUser(pars.chapterLevel) = snHeading(pars.chapterLevel), " \s " & (pars.chapterLevel + 1), "")
         doc.Range(p, p).Text = rightModi & trailing
-        doc.Range(p, p).Fields.Add(doc.Range(p, p), Word.WdFieldType.wdFieldEmpty, "SEQ " & pars.lbl & If(apx, "_apx", "_nol") & " \* ARABIC", False)
-        If pars.chapterLevel >= 0 AndAlso pars.chapterLevel <= 8 Then
+        doc.Range(p, p).Fields.Add(doc.Range(p, p), Word.WdFieldType.wdFieldEmpty, "SEQ " & pars.lbl & If(apx, "_apx", "_nol") & " \* ARABIC" & restart, False)
+        If chap Then
             doc.Range(p, p).Text = capSepSymbols(pars.sepSymbol)
             doc.Range(p, p).Fields.Add(doc.Range(p, p), Word.WdFieldType.wdFieldEmpty, "STYLEREF """ & If(apx, snAppendixHeadUser, snHeadingUser(pars.chapterLevel)) & """ \s" & If(ChapNumLegal, " \* ARABIC", ""), False)
         End If
@@ -211,10 +215,13 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Switches level 1 of the heading-1 list between Arabic and Chinese numbers. The Chinese
-    ''' style in use is kept in oriChapNumStyle when switching to Arabic, and restored.
+    ''' style in use is kept in oriChapNumStyle when switching to Arabic, and restored. Without
+    ''' heading numbering there is nothing to switch.
     ''' </summary>
     Private Sub SetChapNumStyle(ByVal chinese As Boolean)
-        Dim lvl As Word.ListLevel = wdObj.ActiveDocument.Styles(snHeadingUser(0)).ListTemplate.ListLevels(1)
+        Dim lt As Word.ListTemplate = wdObj.ActiveDocument.Styles(snHeadingUser(0)).ListTemplate
+        If IsNothing(lt) Then Exit Sub
+        Dim lvl As Word.ListLevel = lt.ListLevels(1)
         If chinese Then
             If oriChapNumStyle = Word.WdListNumberStyle.wdListNumberStyleArabic Then oriChapNumStyle = Word.WdListNumberStyle.wdListNumberStyleSimpChinNum3
             lvl.NumberStyle = oriChapNumStyle

@@ -139,14 +139,15 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' A list of the captions with the given label. It shares the contents' section, so it has page
-    ''' numbers only when the contents has them.
+    ''' A list of the captions with the given label (by the SEQ identifier FillCaption gives them in
+    ''' the main text). It shares the contents' section, so it has page numbers only when the
+    ''' contents has them.
     ''' </summary>
     Private Sub CT_AddLisfOfCaptions(ByVal pageNumStyle4Fore As Integer, ByVal contentsWithoutPage As Boolean, ByVal title As String, ByVal capLbl As String)
         CT_NewForePage(pageNumStyle4Fore, ThesisTemplateSetups(CurTemplateSetupID).pageNum.pageNumLoc, Not contentsWithoutPage)
         CT_TypeForePage(title)
         With wdObj.Selection
-            .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, "TOC \h \z \c """ & capLbl & """", True)
+            .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, "TOC \h \z \c """ & capLbl & "_nol""", True)
             .TypeParagraph()
         End With
     End Sub

@@ -335,8 +335,8 @@ Namespace Microsoft.Office.Interop.Word
             Dim doc As Document = st.Doc
             Dim n As Integer = 0, last As Integer = 0
             For Each g As Field In doc.AllFields().Where(Function(x) x.Whole.St Is st AndAlso x.Whole.S <= f.Whole.S)
+                If Not IsSeqOf(g, id) Then Continue For
                 Dim gt As List(Of String) = Tokens(g.Code.Text)
-                If gt.Count < 2 OrElse Not gt(0).Equals("SEQ", StringComparison.OrdinalIgnoreCase) OrElse gt(1) <> id Then Continue For
                 Dim lvl As String = Switch(gt, "\s")
                 If lvl IsNot Nothing AndAlso HeadingBetween(st, last, g.Whole.S, Val(lvl)) Then n = 0
                 Dim r As String = Switch(gt, "\r")
@@ -350,6 +350,11 @@ Namespace Microsoft.Office.Interop.Word
             Next
             If Switch(tok, "\h") IsNot Nothing Then Return ""
             Return NumberText(n, fmt)
+        End Function
+
+        Private Function IsSeqOf(g As Field, id As String) As Boolean
+            Dim gt As List(Of String) = Tokens(g.Code.Text)
+            Return gt.Count >= 2 AndAlso gt(0).Equals("SEQ", StringComparison.OrdinalIgnoreCase) AndAlso gt(1) = id
         End Function
 
         Private Function HeadingBetween(st As Story, a As Integer, b As Integer, level As Double) As Boolean
@@ -406,7 +411,8 @@ Namespace Microsoft.Office.Interop.Word
             Return Displayed(st, st.ParaStart(found), found)
         End Function
 
-        ''' <summary>TOC \o "a-b" [\b bookmark]: one line per heading (outline level a..b): text, tab, page.</summary>
+        ''' <summary>TOC \o "a-b" [\b bookmark]: one line per heading (outline level a..b): text, tab, page.
+        ''' With \c "id" the lines are the paragraphs holding a SEQ field of that identifier instead.</summary>
         Private Function Toc(f As Field, tok As List(Of String)) As String
             Dim doc As Document = f.Whole.St.Doc
             Dim st As Story = doc.MainStory
@@ -414,6 +420,7 @@ Namespace Microsoft.Office.Interop.Word
             Dim parts() As String = levels.Split("-"c)
             Dim lo As Integer = CInt(Val(parts(0))), hi As Integer = CInt(Val(parts(parts.Length - 1)))
             Dim a As Integer = 0, b As Integer = st.Length
+            Dim seqId As String = Switch(tok, "\c")
             Dim bmName As String = Switch(tok, "\b")
             If bmName IsNot Nothing Then
                 Dim bm As Bookmark = doc.FindBookmark(bmName)
@@ -426,7 +433,10 @@ Namespace Microsoft.Office.Interop.Word
                 Dim mark As Integer = st.ParaEnd(p)
                 Dim ol As Integer = st.Info(mark).Para.OutlineLevel
                 Dim inside As Boolean = f.Whole.St Is st AndAlso mark >= f.Whole.S AndAlso mark < f.Whole.E
-                If Not inside AndAlso p >= a AndAlso p < b AndAlso ol >= lo AndAlso ol <= hi Then
+                Dim pp As Integer = p
+                Dim listed As Boolean = If(seqId Is Nothing, ol >= lo AndAlso ol <= hi, doc.AllFields().Any(
+                    Function(x) x.Whole.St Is st AndAlso x.Whole.S >= pp AndAlso x.Whole.S < mark AndAlso IsSeqOf(x, seqId)))
+                If Not inside AndAlso p >= a AndAlso p < b AndAlso listed Then
                     sb.Append(Displayed(st, p, mark)).Append(vbTab).Append(doc.PageAt(p)).Append(vbCr)
                 End If
                 p = mark + 1

@@ -97,7 +97,7 @@ Public Class CaptionTests
                    Dim cap As Word.Range = doc.Range().Paragraphs(3).Range
                    Assert.Equal("题注", CType(cap.Style, Word.Style).NameLocal)
                    Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphCenter, cap.ParagraphFormat.Alignment)
-                   Assert.Equal("SEQ 图_nol \* ARABIC", cap.Fields(2).Code.Text.Trim())
+                   Assert.Equal("SEQ 图_nol \* ARABIC \s 1", cap.Fields(2).Code.Text.Trim())
                    ' The cursor waits at the caption's end for its text.
                    Assert.Equal(cap.End - 1, f.wdObj.Selection.Start)
                End Sub)
@@ -174,6 +174,15 @@ Public Class CaptionTests
 
     <Fact>
     Public Sub ChapterNumberStyleAndRestart()
+        ' Without heading numbering there is nothing to switch, and the document stays as it is.
+        Dim plain = NewDoc("正文|绪论")
+        Ui.Run(Sub()
+                   plain.ListTemplates(1).ListLevels(1).LinkedStyle = ""
+                   plain.Range().Paragraphs(1).Range.Style = "标题 1"
+               End Sub)
+        Click(f.tsmiChapNumStyleChinese)
+        Assert.Equal({"绪论"}, Texts(plain))
+        Assert.Equal("", Ui.Run(Function() plain.Range().Paragraphs(1).Range.ListFormat.ListString))
         Dim doc = NewDoc("标题 1|绪论", "标题 1|方法", "标题 1|结论")
         Dim listString = Function(n As Integer) Ui.Run(Function() doc.Range().Paragraphs(n).Range.ListFormat.ListString)
         Ui.Run(Sub() doc.Range(0, 0).Select())
@@ -189,16 +198,61 @@ Public Class CaptionTests
     End Sub
 
     <Fact>
-    Public Sub HeadingFieldsRestartCaptionNumbersPerChapter()
+    Public Sub CaptionNumbersRestartInEachChapter()
+        ' Under the built-in heading each caption's own number restarts after a chapter heading.
         Dim doc = NewDoc("标题 1|绪论", "@", "@", "标题 1|方法", "@")
-        Ui.Run(Sub() doc.Range().Paragraphs(4).Range.Select())
-        Click(f.tsmiFieldsHeading)
-        Ui.Run(Sub()
-                   doc.Range().Select()
-                   f.btnFigCaption.PerformClick()
-               End Sub)
+        For k As Integer = 1 To 3
+            SelectPic(doc, k)
+            Ui.Run(Sub() f.btnFigCaption.PerformClick())
+        Next
         Assert.Equal({"图 1.1" & vbTab, "图 1.2" & vbTab, "方法", "图 2.1" & vbTab},
                      {Para(doc, 3), Para(doc, 5), Para(doc, 6), Para(doc, 8)})
+        ' Under a renamed chapter style the restart fields put in its headings do it.
+        Ui.Run(Sub() f.snHeadingUser(0) = "章")
+        Try
+            doc = NewDoc("正文|绪论", "@", "@", "正文|方法", "@")
+            Ui.Run(Sub()
+                       doc.Styles.Add("章")
+                       doc.ListTemplates(1).ListLevels(1).LinkedStyle = "章"
+                       doc.Range().Paragraphs(1).Range.Style = "章"
+                       doc.Range().Paragraphs(4).Range.Style = "章"
+                       doc.Range().Paragraphs(4).Range.Select()
+                   End Sub)
+            Click(f.tsmiFieldsHeading)
+            Ui.Run(Sub()
+                       doc.Range().Select()
+                       f.btnFigCaption.PerformClick()
+                   End Sub)
+        Finally
+            Ui.Run(Sub() f.snHeadingUser(0) = f.snHeading(0))
+        End Try
+        Assert.Equal({"图 1.1" & vbTab, "图 1.2" & vbTab, "方法", "图 2.1" & vbTab},
+                     {Para(doc, 3), Para(doc, 5), Para(doc, 6), Para(doc, 8)})
+    End Sub
+
+    ''' <summary>The template's lists of figures and of tables, once updated, hold their own captions.</summary>
+    <Fact>
+    Public Sub TemplateListsOfFiguresAndTablesHoldTheirCaptions()
+        Ui.Run(Sub() f.tsmiCreateTemplate.PerformClick())
+        Dim doc As Word.Document = Ui.Run(Function() f.wdObj.ActiveDocument)
+        Dim body As Integer = Ui.Run(Function()
+                                         Dim ps = doc.Range().Paragraphs.Cast(Of Word.Paragraph)().ToList()
+                                         Return ps.FindIndex(Function(x) CType(x.Range.Style, Word.Style).NameLocal = "标题 1") + 2
+                                     End Function)
+        Ui.Run(Sub()
+                   Dim p = doc.Range().Paragraphs(body).Range.Start
+                   doc.Range(p, p).InsertAfter(vbCr & vbCr)
+                   doc.Range().InlineShapes.AddPicture(Photo, , , doc.Range(p, p))
+                   doc.Tables.Add(doc.Range().Paragraphs(body + 1).Range, 2, 2)
+                   doc.Range().Paragraphs(body).Range.Select()
+                   f.btnFigCaption.PerformClick()
+                   doc.Tables(1).Cell(1, 1).Range.Select()
+                   f.btnTabCaption.PerformClick()
+               End Sub)
+        Click(f.tsmiFieldsUpdate)
+        Dim t = Texts(doc)
+        Assert.Equal({"插图目录", "图 1.1" & vbTab & vbTab & "1", ""}, t.Skip(Array.IndexOf(t, "插图目录")).Take(3).ToArray())
+        Assert.Equal({"附表目录", "表 1.1" & vbTab & vbTab & "1", ""}, t.Skip(Array.IndexOf(t, "附表目录")).Take(3).ToArray())
     End Sub
 
     ''' <summary>Selects the pictures and opens the dialog as the enabled menu item would.</summary>

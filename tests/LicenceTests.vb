@@ -252,6 +252,9 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub ReleaseNotesAndPartnerLinksOpenTheirUrl()
+        ' Started as itself, the program's Application.ProductVersion is its own: the project's 1.0.0
+        ' with no build's commit id, so its release notes are release_notes_1.0-word.html.
+        Assert.Equal("1.0.0", GetType(MainForm).Assembly.GetCustomAttribute(Of AssemblyInformationalVersionAttribute)().InformationalVersion)
         ' Mono's Process.Start runs a file whose path is the URL relative to the current folder,
         ' so a recorder placed there stands for the browser.
         Dim dir = Path.Combine(srv.Root, "cwd")
