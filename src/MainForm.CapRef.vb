@@ -347,9 +347,10 @@ Partial Public Class MainForm
                 AddRefField("REF " & curBmName & " \h")
                 sel.TypeText(Choose(k + 1, FigCapCRendText, TabCapCRendText, EquCapCRendText))
             Case CrossRefType.NumberedItem
-                ' A group "[...]" of references just before the cursor takes the new number as
-                ' AddEndNote merges endnotes: "[1]" becomes "[1,2]"; "[1,2]" becomes "[1-3]" and
-                ' "[1-3]" becomes "[1-4]", the former last number hidden in an empty field.
+                ' A group "[...]" of references just before the cursor takes the new number after a
+                ' ","; one more than the last number of a run extends it as AddEndNote merges endnotes:
+                ' "[1,2]" becomes "[1-3]" and "[1-3]" becomes "[1-4]", the former last number hidden
+                ' in an empty field.
                 Dim grp As Word.Range = Nothing
                 If AutoMergeConsecRefs AndAlso sel.Start > 0 AndAlso doc.Range(sel.Start - 1, sel.Start).Text = "]" Then
                     For i As Integer = sel.Start - 1 To sel.Paragraphs(1).Range.Start + 1 Step -1
@@ -364,7 +365,9 @@ Partial Public Class MainForm
                     sel.TypeText("]")
                 Else
                     Dim grpText As String = grp.Text
-                    Dim merged As Boolean = grpText.Contains(",") OrElse grpText.Contains("-")
+                    Dim last As Integer = Val(grp.Fields(grp.Fields.Count).Result.Text)
+                    Dim merged As Boolean = doc.Bookmarks(curBmName).Range.ListFormat.ListValue = last + 1 AndAlso
+                        ((grpText.Contains("-") AndAlso Not grpText.Contains(",")) OrElse (grp.Fields.Count = 2 AndAlso Val(grp.Fields(1).Result.Text) = last - 1))
                     If merged Then
                         Dim sepPos As Integer = grp.Fields(1).Result.End + 1
                         If grpText.Contains(",") Then doc.Range(sepPos, sepPos + 1).Text = "-"

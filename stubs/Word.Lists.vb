@@ -106,8 +106,9 @@ Namespace Microsoft.Office.Interop.Word
         End Function
 
         ''' <summary>The list number of the paragraph ending at mark, counted over the main text in order;
-        ''' numberOnly keeps only the numbers and the delimiters between them (STYLEREF \s).</summary>
-        Friend Function ListNumber(st As Story, mark As Integer, numberOnly As Boolean) As String
+        ''' numberOnly keeps only the numbers and the delimiters between them (STYLEREF \s); value gives
+        ''' only the number of the paragraph's own level.</summary>
+        Friend Function ListNumber(st As Story, mark As Integer, numberOnly As Boolean, Optional value As Boolean = False) As String
             Dim target As ListLevel = LevelOf(st.Info(mark).Para)
             If target Is Nothing OrElse st IsNot MainStory Then Return ""
             Dim t As ListTemplate = target.Template
@@ -123,6 +124,7 @@ Namespace Microsoft.Office.Interop.Word
                 started(k) = True
                 For j As Integer = k + 1 To 9 : started(j) = False : Next
             Next
+            If value Then Return CStr(counts(target.Index))
             Dim fmt As String = target.NumberFormat
             If numberOnly Then
                 Dim a As Integer = fmt.IndexOf("%"c), b As Integer = fmt.LastIndexOf("%"c)

@@ -706,6 +706,12 @@ Namespace Microsoft.Office.Interop.Word
                 Return rng.St.Doc.ListNumber(rng.St, rng.ParaMarks()(0), False)
             End Get
         End Property
+        ''' <summary>The number of the first paragraph at its own list level (0 outside lists).</summary>
+        Public ReadOnly Property ListValue As Integer
+            Get
+                Return CInt(Val(rng.St.Doc.ListNumber(rng.St, rng.ParaMarks()(0), False, True)))
+            End Get
+        End Property
         Public ReadOnly Property ListTemplate As ListTemplate
             Get
                 Dim lv As ListLevel = rng.St.Doc.LevelOf(rng.St.Info(rng.ParaMarks()(0)).Para)

@@ -135,6 +135,7 @@ Namespace Microsoft.Office.Interop.Word
             For Each ch As Char In s
                 Dim c As CharInfo = fmt.Clone()
                 c.Para = If(IsParaEnd(ch), para.Clone(), Nothing)
+                If IsParaEnd(ch) Then para.ListRestart = False ' a list starts again at the first piece only
                 infos.Add(c)
             Next
             Txt.Insert(pos, s) : Info.InsertRange(pos, infos)

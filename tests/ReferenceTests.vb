@@ -108,39 +108,50 @@ Public Class ReferenceTests
         Assert.Equal({"文字[2]" & vbCr, "文字[1]" & vbCr, "-1"}, got)
     End Sub
 
-    ''' <summary>Merging rules: list-item references "[1,2]", "[1-3]", "[1-4]"; without AutoMergeConsecRefs "[1][2]";
-    ''' endnotes merged from the left "[1,2]".</summary>
+    ''' <summary>Merging rules: list-item references merge into a range only numbers that follow one another
+    ''' ("[1,2]", "[1-3]", "[1-4]"; "[1,4,6]", "[2,3,5]", "[1,4,5]") and follow an item inserted above;
+    ''' without AutoMergeConsecRefs "[5][5]"; endnotes merged from the left "[1,2]".</summary>
     <Fact>
     Public Sub ReferencesMergeAsAutoMergeConsecRefsSays()
         Dim f = Ui.Main
         Dim got = Ui.Run(Function()
-                             Dim doc = NewDoc(f, "|A", "|B", "|C", "|1", "|2", "|3", "|4")
-                             NumberAsRefList(doc, 4, 7)
+                             Dim doc = NewDoc(f, "|A", "|B", "|C", "|D", "|E", "|F", "|1", "|2", "|3", "|4", "|5", "|6")
+                             NumberAsRefList(doc, 7, 12)
                              Dim res As New List(Of String)
-                             For i As Integer = 4 To 7
-                                 SetCursor(f, doc.Range().Paragraphs(i).Range.Start)
-                                 f.btnRecordRef.PerformClick()
-                                 SetCursor(f, doc.Range().Paragraphs(1).Range.End - 1)
-                                 f.btnInsertRef.PerformClick()
-                                 res.Add(Shown(doc.Range().Paragraphs(1).Range))
+                             Dim cited()() As Integer = {({1, 2, 3, 4, 6}), ({1, 4, 6}), ({2, 3, 5}), ({1, 4, 5})}
+                             For p As Integer = 1 To 4
+                                 For Each i As Integer In cited(p - 1)
+                                     SetCursor(f, doc.Range().Paragraphs(6 + i).Range.Start)
+                                     f.btnRecordRef.PerformClick()
+                                     Threading.Thread.Sleep(110) ' bookmark names count tenths of a second
+                                     SetCursor(f, doc.Range().Paragraphs(p).Range.End - 1)
+                                     f.btnInsertRef.PerformClick()
+                                     res.Add(Shown(doc.Range().Paragraphs(p).Range))
+                                 Next
                              Next
                              f.AutoMergeConsecRefs = False
-                             SetCursor(f, doc.Range().Paragraphs(2).Range.End - 1)
+                             SetCursor(f, doc.Range().Paragraphs(5).Range.End - 1)
                              f.btnInsertRef.PerformClick()
-                             SetCursor(f, doc.Range().Paragraphs(2).Range.End - 1)
+                             SetCursor(f, doc.Range().Paragraphs(5).Range.End - 1)
                              f.btnInsertRef.PerformClick()
-                             res.Add(Shown(doc.Range().Paragraphs(2).Range))
+                             res.Add(Shown(doc.Range().Paragraphs(5).Range))
                              f.AutoMergeConsecRefs = True
                              f.RefListPara = False
-                             SetCursor(f, doc.Range().Paragraphs(3).Range.End - 1)
+                             SetCursor(f, doc.Range().Paragraphs(6).Range.End - 1)
                              f.btnEditRefs.PerformClick()
-                             SetCursor(f, doc.Range().Paragraphs(3).Range.Start + 1)
+                             SetCursor(f, doc.Range().Paragraphs(6).Range.Start + 1)
                              f.btnEditRefs.PerformClick()
                              f.RefListPara = True
-                             res.Add(Shown(doc.Range().Paragraphs(3).Range))
-                             Return res.ToArray()
+                             res.Add(Shown(doc.Range().Paragraphs(6).Range))
+                             ' A new first item: every cited number goes up by one.
+                             SetCursor(f, doc.Range().Paragraphs(7).Range.Start)
+                             f.wdObj.Selection.TypeParagraph()
+                             doc.Fields.Update()
+                             For p As Integer = 1 To 4 : res.Add(Shown(doc.Range().Paragraphs(p).Range)) : Next
+                             Return res.Select(Function(s) s.TrimEnd(ChrW(13))).ToArray()
                          End Function)
-        Assert.Equal({"A[1]" & vbCr, "A[1,2]" & vbCr, "A[1-3]" & vbCr, "A[1-4]" & vbCr, "B[4][4]" & vbCr, "C[1,2]" & vbCr}, got)
+        Assert.Equal({"A[1]", "A[1,2]", "A[1-3]", "A[1-4]", "A[1-4,6]", "B[1]", "B[1,4]", "B[1,4,6]", "C[2]", "C[2,3]", "C[2,3,5]",
+                      "D[1]", "D[1,4]", "D[1,4,5]", "E[5][5]", "F[1,2]", "A[2-5,7]", "B[2,5,7]", "C[3,4,6]", "D[2,5,6]"}, got)
     End Sub
 
     ''' <summary>Job 3 without RefListPara: endnote references after one another merge into "[1-3]".</summary>
