@@ -282,7 +282,7 @@ Namespace Microsoft.Office.Interop.Word
         Friend Function SeparatorStory(kind As Integer) As Story
             If Not SeparatorStories.ContainsKey(kind) Then
                 Dim st As New Story(Me, StoryKind.EndnoteSeparator)
-                st.Insert(0, New String("—"c, 10))
+                st.Insert(0, If(kind = WdSpecialPane.wdPaneEndnoteContinuationSeparator, ChrW(4), ChrW(3)))
                 SeparatorStories(kind) = st
             End If
             Return SeparatorStories(kind)

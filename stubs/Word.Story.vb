@@ -171,6 +171,8 @@ Namespace Microsoft.Office.Interop.Word
             Dim n As Integer = e - s
             ' The paragraph that loses its mark takes the format of the following mark.
             Txt.Remove(s, n) : Info.RemoveRange(s, n)
+            ' A bookmark whose whole text is deleted goes with it, as in Word.
+            Doc.BookmarkList.RemoveAll(Function(b) b.Rng.St Is Me AndAlso b.Rng.S < b.Rng.E AndAlso b.Rng.S >= s AndAlso b.Rng.E <= e)
             For Each r As Range In LiveRanges()
                 r.S = If(r.S >= e, r.S - n, Math.Min(r.S, s))
                 r.E = If(r.E >= e, r.E - n, Math.Min(r.E, s))

@@ -154,21 +154,45 @@ Public Class ReferenceTests
                       "D[1]", "D[1,4]", "D[1,4,5]", "E[5][5]", "F[1,2]", "A[2-5,7]", "B[2,5,7]", "C[3,4,6]", "D[2,5,6]"}, got)
     End Sub
 
-    ''' <summary>Job 3 without RefListPara: endnote references after one another merge into "[1-3]".</summary>
+    ''' <summary>Job 3 without RefListPara: endnote references after one another merge into "[1-3]"; the
+    ''' endnote separator and continuation separator are removed with the first endnote.</summary>
     <Fact>
     Public Sub EndnoteReferencesMergeIntoRange()
         Dim f = Ui.Main
         Dim got = Ui.Run(Function()
                              Dim doc = NewDoc(f, "|文字")
+                             Dim res As New List(Of String)
                              f.RefListPara = False
                              For i As Integer = 1 To 3
                                  SetCursor(f, doc.Range().Paragraphs(1).Range.End - 1)
                                  f.btnEditRefs.PerformClick()
+                                 res.Add(Shown(doc.Range().Paragraphs(1).Range))
                              Next
                              f.RefListPara = True
-                             Return Shown(doc.Range().Paragraphs(1).Range)
+                             For Each pane In {Word.WdSpecialPane.wdPaneEndnoteSeparator, Word.WdSpecialPane.wdPaneEndnoteContinuationSeparator}
+                                 f.wdObj.ActiveWindow.View.SplitSpecial = pane
+                                 res.Add(f.wdObj.Selection.Paragraphs(1).Range.Text)
+                             Next
+                             f.wdObj.ActiveWindow.View.SplitSpecial = Word.WdSpecialPane.wdPaneNone
+                             Return res.ToArray()
                          End Function)
-        Assert.Equal("文字[1-3]" & vbCr, got)
+        Assert.Equal({"文字[1]" & vbCr, "文字[1,2]" & vbCr, "文字[1-3]" & vbCr, vbCr, vbCr}, got)
+    End Sub
+
+    ''' <summary>Job 2, a recorded target whose whole text is deleted: 插入引用 inserts nothing.</summary>
+    <Fact>
+    Public Sub DeletedTargetInsertsNothing()
+        Dim f = Ui.Main
+        Dim got = Ui.Run(Function()
+                             Dim doc = NewDoc(f, "|见", "标题 1|绪论")
+                             SetCursor(f, doc.Range().Paragraphs(2).Range.Start)
+                             f.btnRecordRef.PerformClick()
+                             doc.Range(doc.Range().Paragraphs(2).Range.Start, doc.Range().Paragraphs(2).Range.End - 1).Delete()
+                             SetCursor(f, doc.Range().Paragraphs(1).Range.End - 1)
+                             f.btnInsertRef.PerformClick()
+                             Return doc.Range().Text
+                         End Function)
+        Assert.Equal("见" & vbCr & vbCr, got)
     End Sub
 
     ''' <summary>Job 3 with RefListPara: edit opens a second pane on the reference list; restore closes it.</summary>
