@@ -253,10 +253,6 @@ Partial Public Class MainForm
             wdObj.ScreenUpdating = True
         End If
 
-        ' A picture pasted or inserted comes selected; with AutoChangePicSize it takes the preset
-        ' size once this event is over (timerAutoChangeFigSize).
-        If AutoChangePicSize AndAlso Sel.InlineShapes.Count <> 0 Then timerAutoChangeFigSize.Start()
-
         ' The flag is true only for exactly one field. Zero fields, or two or more, give false.
         If wdObj.Selection.Fields.Count = 1 Then
             isOneFieldSelected = True
@@ -437,6 +433,14 @@ Partial Public Class MainForm
         If AutoCaption Then
             ' The flag is set only for the duration of the caption attempt.
             autoCapInserting = True : AutoInsertCaption(Sel) : autoCapInserting = False
+        End If
+
+        ' A picture just pasted or inserted leaves the cursor one character past the recorded
+        ' position, as AutoInsertCaption tells it; selected, it takes the preset size once this
+        ' event is over (timerAutoChangeFigSize). A picture merely clicked keeps its size.
+        If AutoChangePicSize AndAlso Sel.Range.Start = prevRng.Start + 1 AndAlso Sel.Previous(Word.WdUnits.wdCharacter).InlineShapes.Count <> 0 Then
+            Sel.Previous(Word.WdUnits.wdCharacter).Select()
+            timerAutoChangeFigSize.Start()
         End If
 
         '记录前一个选中对象

@@ -21,9 +21,10 @@ Partial Public Class MainForm
     Private ReadOnly equRightModis() As String = {"", ")", "]", "}", "】"}
 
     ''' <summary>
-    ''' Word's built-in style names in the program's language (as IsHeadingBuiltIn names them),
-    ''' then the user's names from the current template, blanks filled with the built-in ones.
-    ''' Run once the settings are read.
+    ''' Word's built-in style names in the program's language (as IsHeadingBuiltIn names them) and
+    ''' the program's own (as its template setups in Mru name them: one appendix heading style, so
+    ''' the header's second appendix level names it too), then the user's names from the current
+    ''' template, blanks filled with these. Run once the settings are read.
     ''' </summary>
     Private Sub InitStyleNames()
         snNormal = If(enVersion, "Normal", "正文")
@@ -34,6 +35,8 @@ Partial Public Class MainForm
         For i As Integer = 0 To 8
             snHeading(i) = If(enVersion, "Heading ", "标题 ") & (i + 1)
         Next
+        snRefList = "参考文献"
+        snAppendixHead(0) = "附录" : snAppendixHead(1) = "附录"
         UpdateUserStyleNames()
         ModifyUserStyleNames()
     End Sub

@@ -141,7 +141,7 @@ Namespace Microsoft.Office.Interop.Word
             AdoptFields(MainStory)
         End Sub
 
-        ''' <summary>Makes Field objects for the field characters of a story loaded from a file.</summary>
+        ''' <summary>Makes Field objects for the field characters of a story loaded from a file or pasted.</summary>
         Friend Sub AdoptFields(st As Story)
             Dim stack As New Stack(Of Integer)
             For i As Integer = 0 To st.Length - 1
@@ -150,7 +150,7 @@ Namespace Microsoft.Office.Interop.Word
                     Case ChrW(21)
                         If stack.Count > 0 Then
                             Dim s As Integer = stack.Pop()
-                            If Not FieldList.Any(Function(f) f.Whole.St Is st AndAlso f.Whole.S = s) Then FieldList.Add(New Field(New Range(st, s, i + 1)))
+                            If Not AllFields().Any(Function(f) f.Whole.St Is st AndAlso f.Whole.S = s) Then FieldList.Add(New Field(New Range(st, s, i + 1)))
                         End If
                 End Select
             Next

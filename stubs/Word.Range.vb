@@ -124,7 +124,7 @@ Namespace Microsoft.Office.Interop.Word
             Copy()
             Delete()
         End Sub
-        ''' <summary>Replaces the range with the stand-in's clipboard (text and formats of the last Copy/Cut).</summary>
+        ''' <summary>Replaces the range with the stand-in's clipboard (text and formats of the last Copy/Cut); the range then spans it.</summary>
         Public Sub Paste()
             Dim clip As Tuple(Of String, List(Of CharInfo)) = St.Doc.App.Clipboard
             If clip Is Nothing Then Throw New COMException("The clipboard is empty.")
@@ -137,7 +137,7 @@ Namespace Microsoft.Office.Interop.Word
                 Dim sh As InlineShape = TryCast(clip.Item2(i).Obj, InlineShape)
                 If sh IsNot Nothing Then infos(i).Obj = sh.CopyAt(New Range(St, p0 + i, p0 + i + 1))
             Next
-            E = S + clip.Item1.Length
+            S = p0 : E = p0 + clip.Item1.Length
         End Sub
 
         Public Property Style As Object

@@ -110,10 +110,16 @@ Namespace Microsoft.Office.Interop.Word
             Rng.Replace(ChrW(CharacterNumber And &HFFFF), fmt)
             Rng.S = Rng.E
         End Sub
-        ''' <summary>A next-page section break ends the paragraph and starts a new section (Chr(12)).</summary>
+        ''' <summary>A next-page section break ends the paragraph and starts a new section (Chr(12)). A
+        ''' section break (Word's types 2 to 5) goes in before a selection, which keeps its text; other
+        ''' breaks replace it.</summary>
         Public Sub InsertBreak(Optional ByRef Type As Object = Nothing)
             Dim t As Integer = If(Type Is Nothing, WdBreakType.wdPageBreak, CInt(Type))
-            TypeText(If(t = WdBreakType.wdLineBreak, ChrW(11), ChrW(12)))
+            If t < WdBreakType.wdLineBreak AndAlso Rng.E > Rng.S Then
+                Rng.St.Insert(Rng.S, ChrW(12))
+            Else
+                TypeText(If(t = WdBreakType.wdLineBreak, ChrW(11), ChrW(12)))
+            End If
         End Sub
 
         Public Function Delete(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer

@@ -143,12 +143,14 @@ Namespace Microsoft.Office.Interop.Word
             Return pos
         End Function
 
-        ''' <summary>Inserts characters copied from elsewhere (their formats and anchored objects kept).</summary>
+        ''' <summary>Inserts characters copied from elsewhere (their formats and anchored objects kept;
+        ''' their field characters become fields).</summary>
         Friend Sub InsertCopy(pos As Integer, s As String, infos As List(Of CharInfo))
             pos = Math.Max(0, Math.Min(pos, Txt.Length - 1))
             Txt.Insert(pos, s) : Info.InsertRange(pos, infos)
             Shift(pos, s.Length, Nothing)
             Doc.TextChanged(Me, pos, s.Length, 0)
+            Doc.AdoptFields(Me)
         End Sub
 
         ''' <summary>Moves the live ranges past text inserted at pos. A collapsed range at pos stays in

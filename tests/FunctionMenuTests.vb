@@ -91,17 +91,21 @@ Public Class FunctionMenuTests
     Public Sub ChapterSelectAndCopyKeepsBookmarks()
         Dim f = Ui.Main
         Dim d = NewDoc("标题 1|One", "a", "标题 1|Two", "b")
+        ' Text as shown: field codes and marks left out.
+        Dim shown = Function(t As String) Text.RegularExpressions.Regex.Replace(t, ChrW(19) & "[^" & ChrW(20) & "]*" & ChrW(20) & "|" & ChrW(21), "")
         Ui.Run(Sub()
                    d.Bookmarks.Add("_TadHea1", d.Range(0, 3))
+                   d.Range(5, 5).Fields.Add(d.Range(5, 5), Word.WdFieldType.wdFieldEmpty, "SEQ 图", False)
                    d.Range(5, 5).Select()
                End Sub)
         Click(f.tsmiSelectChapSec)
-        Assert.Equal("One" & vbCr & "a" & vbCr, Ui.Run(Function() f.wdObj.Selection.Text))
+        Assert.Equal("One" & vbCr & "a1" & vbCr, shown(Ui.Run(Function() f.wdObj.Selection.Text)))
         Click(f.tsmiCopyChapSecUpward)
-        Assert.Equal("One" & vbCr & "a" & vbCr & "One" & vbCr & "a" & vbCr & "Two" & vbCr & "b" & vbCr, Ui.Run(Function() d.Range().Text))
+        ' The copy's caption number is a field of its own, renumbered by the update.
+        Assert.Equal("One" & vbCr & "a1" & vbCr & "One" & vbCr & "a2" & vbCr & "Two" & vbCr & "b" & vbCr, shown(Ui.Run(Function() d.Range().Text)))
         Ui.Run(Sub() d.Bookmarks.ShowHidden = True)
         Assert.Equal(0, Ui.Run(Function() d.Bookmarks("_TadHea1").Range.Start))
-        Assert.Equal(6, Ui.Run(Function() f.wdObj.Selection.Start))
+        Assert.Equal(Ui.Run(Function() d.Range().Paragraphs(3).Range.Start), Ui.Run(Function() f.wdObj.Selection.Start))
     End Sub
 
     <Fact>
@@ -129,10 +133,14 @@ Public Class FunctionMenuTests
         Assert.Equal(cm(4), Ui.Run(Function() d.Range().InlineShapes(1).Width), 2)
     End Sub
 
+    ''' <summary>With AutoChangePicSize a picture just inserted or pasted (the cursor left just after
+    ''' it, the selection change then reported) takes the preset size; one merely clicked keeps its own.</summary>
     <Fact>
-    Public Sub SelectedPictureTakesPresetSizeWhenAutoChangeIsOn()
+    Public Sub NewPictureTakesPresetSizeWhenAutoChangeIsOn()
         Dim f = Ui.Main
-        Dim d = NewDoc("x")
+        Dim d = NewDoc("x", "y")
+        Dim heights = Function() Ui.Run(Function() d.Range().InlineShapes.Cast(Of Word.InlineShape)().Select(Function(p) p.Height).ToArray())
+        Dim cm3 As Single = Ui.Run(Function() f.wdObj.CentimetersToPoints(3))
         Ui.Run(Sub()
                    f.PicSize = New ThesesAssistDrawer_Word.PictureSize With {.height = 3, .width = 4}
                    f.AutoChangePicSize = True : f.ChangePicHeight = True : f.ChangePicWidth = False
@@ -140,9 +148,28 @@ Public Class FunctionMenuTests
                    d.Range(0, 1).Select()
                End Sub)
         Ui.Pump()
+        Assert.Equal({75.0F}, heights())
+        ' "@x|y|": a picture file inserted before "y", then the first picture pasted after "y".
+        Ui.Run(Sub()
+                   d.Range(3, 3).Select()
+                   f.wdObj.Selection.InlineShapes.AddPicture(Picture(200, 100))
+                   f.wdObj.Selection.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
+               End Sub)
+        Ui.Pump()
+        Ui.Run(Sub()
+                   d.Range(0, 1).Copy()
+                   d.Range(5, 5).Select()
+                   f.wdObj.Selection.Paste()
+                   f.wdObj.Selection.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
+               End Sub)
+        Ui.Pump()
         Ui.Run(Sub() f.AutoChangePicSize = False)
-        Assert.Equal(Ui.Run(Function() f.wdObj.CentimetersToPoints(3)), Ui.Run(Function() d.Range().InlineShapes(1).Height), 2)
+        Dim h = heights()
+        Assert.Equal(75.0F, h(0))
+        Assert.Equal(cm3, h(1), 2)
+        Assert.Equal(cm3, h(2), 2)
     End Sub
+
     <Fact>
     Public Sub MakeSameHeightWidthSizeScale()
         Dim f = Ui.Main
@@ -170,8 +197,10 @@ Public Class FunctionMenuTests
     Public Sub LandscapeSectionBetweenPortraitOnes()
         Dim f = Ui.Main
         Dim d = NewDoc("a", "b", "c")
-        Ui.Run(Sub() d.Range(2, 2).Select())
+        ' The selected text stays, once, after the breaks (as in Word) and the new page's empty paragraph.
+        Ui.Run(Sub() d.Range(2, 3).Select())
         Click(f.tsmiPageLandscape)
+        Assert.Equal("a" & vbCr & ChrW(12) & vbCr & ChrW(12) & "b" & vbCr & "c" & vbCr, Ui.Run(Function() d.Range().Text))
         Assert.Equal(3, Ui.Run(Function() d.Sections.Count))
         Assert.Equal(Word.WdOrientation.wdOrientLandscape, Ui.Run(Function() d.Sections(2).PageSetup.Orientation))
         Assert.Equal(Word.WdOrientation.wdOrientPortrait, Ui.Run(Function() d.Sections(3).PageSetup.Orientation))

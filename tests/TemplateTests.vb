@@ -149,6 +149,32 @@ Public Class TemplateTests
         Assert.Equal({"标题 1|第1章|绪论", "标题 2|1.1|背景", "标题 3|1.1.1|方法", "正文||2020年的研究", "参考文献||作者. 题名[J]."}, Paras(d))
     End Sub
 
+    ''' <summary>
+    ''' In the program's own template, the appendix header items show the appendix heading, its
+    ''' number and title (the switch on the recorded heading's page).
+    ''' </summary>
+    <Fact>
+    Public Sub AppendixHeaderFieldsShowAppendixHeading()
+        Dim f = Ui.Main
+        Assert.Empty(ClickAnswering(f.tsmiCreateTemplate))
+        Dim d As Word.Document = Ui.Run(Function() f.wdObj.ActiveDocument)
+        For Each item In {f.tsmiHeaderAppendixHead1, f.tsmiHeaderAppendixHeadSwitch}
+            Dim header = Ui.Run(Function()
+                                    Dim apx As Word.Range = d.Range().Paragraphs.Cast(Of Word.Paragraph)().First(Function(p) p.Range.Text.StartsWith("【附录标题】")).Range
+                                    apx.Select()
+                                    f.btnRecordRef.PerformClick()
+                                    f.wdObj.ActiveWindow.ActivePane.View.SeekView = Word.WdSeekView.wdSeekCurrentPageHeader
+                                    item.Enabled = True
+                                    item.PerformClick()
+                                    f.wdObj.ActiveWindow.ActivePane.View.SeekView = Word.WdSeekView.wdSeekMainDocument
+                                    Return apx.Sections(1).Headers(1).Range
+                                End Function)
+            Assert.Equal("附录A 【附录标题】", Ui.Run(Function() header.Fields(1).Result.Text))
+            ' Nor does the switch's other level name a style the document lacks (inner results sit in the codes).
+            Assert.DoesNotContain("错误", Ui.Run(Function() header.Text))
+        Next
+    End Sub
+
     ''' <summary>GetRegStrs: one start-anchored pattern per modifier pair, escaped, deduplicated.</summary>
     <Fact>
     Public Sub RegStrsFollowNumStyleAndModifiers()
