@@ -430,16 +430,20 @@ Partial Public Class MainForm
 
     '-------------------自定义事件处理函数-------------------
     Private Sub WindowSelectionChange(ByVal Sel As Word.Selection)
+        ' A picture just pasted or inserted leaves the cursor one character past the recorded
+        ' position, as AutoInsertCaption tells it; its range is taken before a caption moves the
+        ' cursor. Selected, it takes the preset size once this event is over
+        ' (timerAutoChangeFigSize). A picture merely clicked keeps its size.
+        Dim newPicRng As Word.Range = Nothing
+        If AutoChangePicSize AndAlso Sel.Range.Start = prevRng.Start + 1 AndAlso Sel.Previous(Word.WdUnits.wdCharacter).InlineShapes.Count <> 0 Then newPicRng = Sel.Previous(Word.WdUnits.wdCharacter)
+
         If AutoCaption Then
             ' The flag is set only for the duration of the caption attempt.
             autoCapInserting = True : AutoInsertCaption(Sel) : autoCapInserting = False
         End If
 
-        ' A picture just pasted or inserted leaves the cursor one character past the recorded
-        ' position, as AutoInsertCaption tells it; selected, it takes the preset size once this
-        ' event is over (timerAutoChangeFigSize). A picture merely clicked keeps its size.
-        If AutoChangePicSize AndAlso Sel.Range.Start = prevRng.Start + 1 AndAlso Sel.Previous(Word.WdUnits.wdCharacter).InlineShapes.Count <> 0 Then
-            Sel.Previous(Word.WdUnits.wdCharacter).Select()
+        If Not IsNothing(newPicRng) Then
+            newPicRng.Select()
             timerAutoChangeFigSize.Start()
         End If
 

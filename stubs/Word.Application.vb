@@ -21,10 +21,11 @@ Namespace Microsoft.Office.Interop.Word
 
         ''' <summary>
         ''' Hidden and empty, as Word started through automation. The README's start command sets
-        ''' WORD_STANDIN_VISIBLE=1 to get Word as a person starts it: shown, with one empty document.
+        ''' WORD_STANDIN_VISIBLE=1 to get Word as a person starts it: shown, with one empty document,
+        ''' made once the caller has connected, so it sees that document's DocumentChange.
         ''' </summary>
         Public Sub New()
-            If Environment.GetEnvironmentVariable("WORD_STANDIN_VISIBLE") = "1" Then Documents.Add() : Visible = True
+            If Environment.GetEnvironmentVariable("WORD_STANDIN_VISIBLE") = "1" Then Visible = True : shownForm.BeginInvoke(Sub() Documents.Add())
         End Sub
 
         Public ReadOnly Property Documents As Documents

@@ -138,7 +138,7 @@ Public Class FunctionMenuTests
     <Fact>
     Public Sub NewPictureTakesPresetSizeWhenAutoChangeIsOn()
         Dim f = Ui.Main
-        Dim d = NewDoc("x", "y")
+        Dim d = NewDoc("x", "y", "")
         Dim heights = Function() Ui.Run(Function() d.Range().InlineShapes.Cast(Of Word.InlineShape)().Select(Function(p) p.Height).ToArray())
         Dim cm3 As Single = Ui.Run(Function() f.wdObj.CentimetersToPoints(3))
         Ui.Run(Sub()
@@ -149,7 +149,7 @@ Public Class FunctionMenuTests
                End Sub)
         Ui.Pump()
         Assert.Equal({75.0F}, heights())
-        ' "@x|y|": a picture file inserted before "y", then the first picture pasted after "y".
+        ' "@x|y||": a picture file inserted before "y", then the first picture pasted after "y".
         Ui.Run(Sub()
                    d.Range(3, 3).Select()
                    f.wdObj.Selection.InlineShapes.AddPicture(Picture(200, 100))
@@ -163,11 +163,25 @@ Public Class FunctionMenuTests
                    f.wdObj.Selection.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
                End Sub)
         Ui.Pump()
-        Ui.Run(Sub() f.AutoChangePicSize = False)
+        ' With auto caption on as well, a picture pasted into the empty last paragraph gets its caption and the preset size.
+        Ui.Run(Sub()
+                   f.AutoCaption = True
+                   d.Range(0, 1).Copy()
+                   d.Range(7, 7).Select()
+                   f.wdObj.Selection.Paste()
+                   f.wdObj.Selection.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
+               End Sub)
+        Ui.Pump()
+        Ui.Run(Sub()
+                   f.AutoChangePicSize = False
+                   f.AutoCaption = False
+               End Sub)
         Dim h = heights()
         Assert.Equal(75.0F, h(0))
         Assert.Equal(cm3, h(1), 2)
         Assert.Equal(cm3, h(2), 2)
+        Assert.Equal(cm3, h(3), 2)
+        Assert.StartsWith("图 ", Ui.Run(Function() d.Range().Paragraphs(4).Range.Text))
     End Sub
 
     <Fact>
