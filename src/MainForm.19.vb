@@ -35,16 +35,7 @@ Partial Public Class MainForm
             ' A zero first-line indent keeps an inherited indent from shifting the aligned page
             ' number.
             .FirstLineIndent = wdObj.CentimetersToPoints(0)
-            ' Locations 0 and 3 are centred, 1 and 4 are left-aligned, and all others are
-            ' right-aligned, for either header or footer.
-            Select Case pageNumLoc
-                Case 0, 3
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
-                Case 1, 4
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphLeft
-                Case Else
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
-            End Select
+            .Alignment = PageNumAlignment(pageNumLoc)
         End With
         wdSelection.Font.Name = "Times New Roman"
         wdSelection.Font.Size = 9
@@ -200,14 +191,7 @@ Partial Public Class MainForm
 
         With wdSelection.ParagraphFormat
             .FirstLineIndent = wdObj.CentimetersToPoints(0)
-            Select Case pageNumLoc
-                Case 0, 3
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
-                Case 1, 4
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphLeft
-                Case Else
-                    .Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
-            End Select
+            .Alignment = PageNumAlignment(pageNumLoc)
         End With
         wdSelection.Font.Name = "Times New Roman"
 
@@ -222,6 +206,21 @@ Partial Public Class MainForm
         wdSelection.HeaderFooter.LinkToPrevious = False
         ActivateMainDocument(wdObj.ActiveWindow)
     End Sub
+
+    ''' <summary>
+    ''' Locations 0 and 3 are centred, 1 and 4 are left-aligned, and all others are right-aligned,
+    ''' for either header or footer.
+    ''' </summary>
+    Private Function PageNumAlignment(ByVal pageNumLoc As Integer) As Word.WdParagraphAlignment
+        Select Case pageNumLoc
+            Case 0, 3
+                Return Word.WdParagraphAlignment.wdAlignParagraphCenter
+            Case 1, 4
+                Return Word.WdParagraphAlignment.wdAlignParagraphLeft
+            Case Else
+                Return Word.WdParagraphAlignment.wdAlignParagraphRight
+        End Select
+    End Function
 
     Private Sub CT_AddCover()
         'add cover section

@@ -334,7 +334,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Headers or footers holding text get their line (a top border, as CT_AddChapSec draws both)
     ''' or lose it; on the page-number side, those holding a page-number field are aligned as
-    ''' pageNumLoc says (0 and 3 centred, 1 and 4 left, others right).
+    ''' pageNumLoc says (PageNumAlignment).
     ''' </summary>
     Private Sub UL_UpdateHeadersFooters(ByVal hfs As Word.HeadersFooters, ByVal horiLine As Boolean, ByVal horiLineWidth As Integer, ByVal isPageNumSide As Boolean, ByVal pageNumLoc As Integer)
         For Each wdHeaderFooter As Word.HeaderFooter In hfs
@@ -342,16 +342,7 @@ Partial Public Class MainForm
             With wdHeaderFooter.Range.ParagraphFormat
                 .Borders(Word.WdBorderType.wdBorderTop).LineStyle = IIf(horiLine, Word.WdLineStyle.wdLineStyleSingle, Word.WdLineStyle.wdLineStyleNone)
                 If horiLine Then .Borders(Word.WdBorderType.wdBorderTop).LineWidth = GetWordLineWidth(horiLineWidth)
-                If isPageNumSide AndAlso wdHeaderFooter.Range.Fields.Count <> 0 Then
-                    Select Case pageNumLoc
-                        Case 0, 3
-                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
-                        Case 1, 4
-                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphLeft
-                        Case Else
-                            .Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
-                    End Select
-                End If
+                If isPageNumSide AndAlso wdHeaderFooter.Range.Fields.Count <> 0 Then .Alignment = PageNumAlignment(pageNumLoc)
             End With
         Next
     End Sub
