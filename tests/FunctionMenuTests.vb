@@ -6,22 +6,6 @@ Imports Word = Microsoft.Office.Interop.Word
 ''' are clicked as the enabled item is (Enabled set as a registered copy's drop-down would leave it).
 ''' </summary>
 Public Class FunctionMenuTests
-    ''' <summary>A new document with one paragraph per entry ("style|text" or plain text); caret at 0.</summary>
-    Private Shared Function NewDoc(ParamArray paras() As String) As Word.Document
-        Dim f = Ui.Main
-        Return Ui.Run(Function()
-                          Dim d As Word.Document = f.wdObj.Documents.Add()
-                          Dim sel As Word.Selection = f.wdObj.Selection
-                          For i As Integer = 0 To paras.Length - 1
-                              If i > 0 Then sel.TypeParagraph()
-                              Dim parts() As String = paras(i).Split("|"c)
-                              sel.Style = If(parts.Length = 2, parts(0), "正文")
-                              sel.TypeText(parts.Last())
-                          Next
-                          d.Range(0, 0).Select()
-                          Return d
-                      End Function)
-    End Function
 
     Private Shared Sub Click(item As ToolStripMenuItem)
         Ui.Run(Sub()

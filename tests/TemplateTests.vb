@@ -8,21 +8,6 @@ Imports Strs = ThesesAssistDrawer_Word.My.Resources.TadStrings
 ''' layouts, each from its menu item; then the manual-number rules regulate rests on.
 ''' </summary>
 Public Class TemplateTests
-    ''' <summary>A new document with one paragraph per "style|text" entry.</summary>
-    Private Shared Function NewDoc(ParamArray paras() As String) As Word.Document
-        Dim f = Ui.Main
-        Return Ui.Run(Function()
-                          Dim d As Word.Document = f.wdObj.Documents.Add()
-                          Dim sel As Word.Selection = f.wdObj.Selection
-                          For i As Integer = 0 To paras.Length - 1
-                              If i > 0 Then sel.TypeParagraph()
-                              sel.Style = paras(i).Split("|"c)(0)
-                              sel.TypeText(paras(i).Split("|"c)(1))
-                          Next
-                          Return d
-                      End Function)
-    End Function
-
     ''' <summary>"style|listString|text" of each paragraph.</summary>
     Private Shared Function Paras(d As Word.Document) As String()
         Return Ui.Run(Function() d.Range().Paragraphs.Cast(Of Word.Paragraph)().Select(

@@ -1,4 +1,5 @@
 Imports System.Threading
+Imports Word = Microsoft.Office.Interop.Word
 
 ''' <summary>
 ''' Runs test code on one long-lived UI thread with a message loop, as the program's own
@@ -80,4 +81,21 @@ Public Module Ui
             Return started
         End Get
     End Property
+
+    ''' <summary>A new document with one paragraph per entry ("style|text" or plain text); caret at 0.</summary>
+    Public Function NewDoc(ParamArray paras() As String) As Word.Document
+        Dim f = Main
+        Return Ui.Run(Function()
+                          Dim d As Word.Document = f.wdObj.Documents.Add()
+                          Dim sel As Word.Selection = f.wdObj.Selection
+                          For i As Integer = 0 To paras.Length - 1
+                              If i > 0 Then sel.TypeParagraph()
+                              Dim parts() As String = paras(i).Split("|"c)
+                              sel.Style = If(parts.Length = 2, parts(0), "正文")
+                              sel.TypeText(parts.Last())
+                          Next
+                          d.Range(0, 0).Select()
+                          Return d
+                      End Function)
+    End Function
 End Module
