@@ -162,22 +162,28 @@ Partial Public Class MainForm
             'In case of the locater is on endnote ref
             'need to consider detect the ref text around
             'the locater then the process can be carried out
-            For i = selST To selRng.Start Step -1
+            'Both scans stay in the paragraph and stop at the
+            'bracket of another ref: the cursor is outside refs
+            For i = selST To selRng.Start + 1 Step -1
                 txtInRngSelPar = _
                     doc.Range(Start:=i - 1, End:=i).Text
 
                 If txtInRngSelPar = "[" Then
                     ENrefStartInRngLeft = i - 1
                     Exit For
+                ElseIf txtInRngSelPar = "]" Then
+                    Exit For
                 End If
             Next
 
-            For i = selST To selRng.End
+            For i = selST To selRng.End - 1
                 txtInRngSelPar = _
                     doc.Range(Start:=i, End:=i + 1).Text
 
                 If txtInRngSelPar = "]" Then
                     ENrefEndInRngLeft = i + 1
+                    Exit For
+                ElseIf txtInRngSelPar = "[" Then
                     Exit For
                 End If
             Next

@@ -286,7 +286,7 @@ Partial Public Class MainForm
     Private Function IsMTLfieldSelected() As Boolean
         Dim mtlCode As String
         If enVersion Then
-            mtlCode = "" '"Medium type and physical carrier
+            mtlCode = "文献载体标识" 'InsertMacroButton types the Chinese label in either version
         Else
             mtlCode = "文献载体标识"
         End If
@@ -313,7 +313,7 @@ Partial Public Class MainForm
     Private Function IsRTLfieldSelected() As Boolean
         Dim rtlCode As String
         If enVersion Then
-            rtlCode = "" '"Reference type
+            rtlCode = "文献类型标识" 'InsertMacroButton types the Chinese label in either version
         Else
             rtlCode = "文献类型标识"
         End If

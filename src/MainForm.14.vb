@@ -403,16 +403,16 @@ Partial Public Class MainForm
             ' Adds an empty paragraph at the very end of the story as a working spot for inserted
             ' fields.
             .Collapse(Word.WdCollapseDirection.wdCollapseStart)
-            .EndKey()
+            .EndKey(Word.WdUnits.wdStory)
             .TypeParagraph()
         End With
     End Sub
 
     Private Sub UpdateDocLayoutsPost()
         With wdObj.Selection
-            ' Removes one character after the selection, so it only takes out the paragraph added
-            ' by UpdateDocLayoutsPre when the selection sits right before that mark.
-            .Delete(Word.WdUnits.wdCharacter, 1)
+            ' Removes one character before the selection, so it only takes out the paragraph mark
+            ' typed by UpdateDocLayoutsPre when the selection still sits right after that mark.
+            .Delete(Word.WdUnits.wdCharacter, -1)
         End With
     End Sub
 
@@ -423,7 +423,9 @@ Partial Public Class MainForm
         ' Any failure to load, including a missing, unreadable or unsupported file, yields False;
         ' True means System.Drawing could decode the file.
         Try
-            imf = Image.FromFile(fileName).RawFormat
+            Using img As Image = Image.FromFile(fileName)
+                imf = img.RawFormat
+            End Using
         Catch ex As Exception
             Return False
         End Try

@@ -534,12 +534,10 @@ Partial Public Class MainForm
         Dim tgt As EnvironmentVariableTarget = EnvironmentVariableTarget.User
         Dim pathVal As String = Environment.GetEnvironmentVariable("Path", tgt)
 
-        If pathVal.StartsWith(curDir) Then
-            pathVal = pathVal.Replace(curDir & ";", "")
-        ElseIf pathVal.Contains(curDir) Then
-            pathVal = pathVal.Replace(";" & curDir, "")
-        Else : Exit Sub
-        End If
+        ' Whole entries only: another folder whose name begins with curDir stays.
+        Dim entries As New List(Of String)(pathVal.Split(";"c))
+        If entries.RemoveAll(Function(p) p = curDir) = 0 Then Exit Sub
+        pathVal = String.Join(";", entries)
 
         Environment.SetEnvironmentVariable("Path", pathVal, tgt)
     End Sub
@@ -547,8 +545,8 @@ Partial Public Class MainForm
         Dim tgt As EnvironmentVariableTarget = EnvironmentVariableTarget.User
         Dim pathVal As String = Environment.GetEnvironmentVariable("Path", tgt)
 
-        ' The substring test keeps curDir from being appended twice.
-        If Not pathVal.Contains(curDir) Then
+        ' The entry test keeps curDir from being appended twice.
+        If Not pathVal.Split(";"c).Contains(curDir) Then
             pathVal &= ";" & curDir
             Environment.SetEnvironmentVariable("Path", pathVal, tgt)
         End If
@@ -615,6 +613,7 @@ Partial Public Class MainForm
         pStartInstall4RunTime.StartInfo.FileName = curDir & "\WordRibbon\setup.exe"
         pStartInstall4RunTime.Start()
         pStartInstall4RunTime.WaitForExit()
+        pStartInstall4RunTime.Dispose()
     End Sub
     ''' <summary>
     ''' No As clause, so the result is a boxed Boolean.
@@ -629,12 +628,12 @@ Partial Public Class MainForm
 
     Private Function CheckRegistry4VSI() As Boolean
         Try
-            Dim RegKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software").
-                    CreateSubKey("Microsoft").
-                    CreateSubKey("VSTO").
-                    CreateSubKey("Security").
-                    CreateSubKey("Inclusion").
-                    CreateSubKey("15e55016-eb02-4e63-812c-a0005eceb932")
+            Dim RegKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software").
+                    OpenSubKey("Microsoft").
+                    OpenSubKey("VSTO").
+                    OpenSubKey("Security").
+                    OpenSubKey("Inclusion").
+                    OpenSubKey("15e55016-eb02-4e63-812c-a0005eceb932")
 
             If IsNothing(RegKey) Then
                 Return False

@@ -635,6 +635,7 @@ Partial Public Class MainForm
             Me.tsmiDissertation.ToolTipText = My.Resources.TadStrings.tttDissertationDetail
             Me.tsmiPatent.ToolTipText = My.Resources.TadStrings.tttPatentDetail
             Me.tsmiStandard.ToolTipText = My.Resources.TadStrings.tttStandardDetail
+            Me.tsmiMonographSub.ToolTipText = My.Resources.TadStrings.tttMonographDetail
             Me.tsmiJournalSub.ToolTipText = My.Resources.TadStrings.tttJournalSubDetail
             Me.tsmiNewspaperSub.ToolTipText = My.Resources.TadStrings.tttNewspaperSubDetail
             Me.tsmiElectronicResource.ToolTipText = My.Resources.TadStrings.tttElectronicResourceDetail
@@ -681,8 +682,7 @@ Partial Public Class MainForm
 
 #Region "Disable DropDownItems for the given ToolStripMenuItem in tsmiJournals and so on"
     ''' <summary>
-    ''' A cast failure ends the loop, so items after the first one that is not a ToolStripMenuItem,
-    ''' such as a separator, keep their Enabled state.
+    ''' An item that is not a ToolStripMenuItem, such as a separator, is skipped.
     ''' </summary>
     Private Sub DisableDropDownItems(ByVal tsmiParent As ToolStripMenuItem)
         Dim tsmi As ToolStripMenuItem
@@ -692,7 +692,7 @@ Partial Public Class MainForm
             Try
                 tsmi = CType(tsddi, ToolStripMenuItem)
             Catch exc As InvalidCastException
-                Exit Sub
+                Continue For
             End Try
             tsmi.Enabled = False
         Next

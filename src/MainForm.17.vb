@@ -23,13 +23,12 @@ Partial Public Class MainForm
 
     Private Sub EnableDropDownItems(ByVal tsmiParent As ToolStripMenuItem)
         Dim tsmi As ToolStripMenuItem
-        ' Enabling stops at the first item that is not a ToolStripMenuItem, such as a separator.
-        ' Later items are left as they are.
+        ' An item that is not a ToolStripMenuItem, such as a separator, is skipped.
         For Each tsmd As ToolStripItem In tsmiParent.DropDownItems
             Try
                 tsmi = DirectCast(tsmd, ToolStripMenuItem)
             Catch icE As InvalidCastException
-                Exit Sub
+                Continue For
             End Try
             tsmi.Enabled = True
         Next

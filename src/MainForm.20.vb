@@ -168,9 +168,9 @@ Partial Public Class MainForm
             If .ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                 ext = System.IO.Path.GetExtension(.FileName)
                 Try
-                    ' The save format follows the chosen file's extension. Each case matches one
-                    ' filter entry.
-                    Select Case ext
+                    ' The save format follows the chosen file's extension, in any case. Each case
+                    ' matches one filter entry.
+                    Select Case ext.ToLower()
                         Case ".dotx"
                             wdObj.ActiveDocument.SaveAs2(.FileName, Word.WdSaveFormat.wdFormatXMLTemplate)
                         Case ".dot"

@@ -204,13 +204,17 @@ Partial Public Class MainForm
 
         OleMessageFilter.Register()
         Dim curRange As Word.Range
-        With wdObj.Selection
-            curRange = .Paragraphs.Item(1).Range
-            ' Drops the trailing paragraph mark before copying, so only the paragraph text reaches
-            ' the clipboard. Unlike the other handlers, this step has no Try.
-            curRange.MoveEnd(Unit:=Word.WdUnits.wdCharacter, Count:=-1)
-            curRange.Copy()
-        End With
+        Try
+            With wdObj.Selection
+                curRange = .Paragraphs.Item(1).Range
+                ' Drops the trailing paragraph mark before copying, so only the paragraph text
+                ' reaches the clipboard.
+                curRange.MoveEnd(Unit:=Word.WdUnits.wdCharacter, Count:=-1)
+                curRange.Copy()
+            End With
+        Catch ex As Exception
+
+        End Try
         ActivateWdObj2(wdObj)
         OleMessageFilter.Revoke()
     End Sub

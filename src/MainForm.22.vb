@@ -264,6 +264,8 @@ Partial Public Class MainForm
         Dim nwVer As String = GetNewestVersion()
         Dim extVer As String = Application.ProductVersion
         If (extVer.EndsWith(".0")) Then extVer = extVer.Substring(0, extVer.Length - 2)
+        ' Versions are ranked part by part as numbers (1.10 after 1.9): each part is right-aligned.
+        Dim verKey As Func(Of String, String) = Function(v) String.Join(".", v.Split("."c).Select(Function(n) n.PadLeft(9)))
 
         If (nwVer = "") Then
             System.Windows.Forms.MessageBox.Show(My.Resources.TadStrings.msgVersionAlreadyNewest, _
@@ -271,7 +273,7 @@ Partial Public Class MainForm
                                            MessageBoxButtons.OK, _
                                            MessageBoxIcon.Asterisk)
             Exit Sub
-        ElseIf (nwVer > extVer) Then
+        ElseIf (verKey(nwVer) > verKey(extVer)) Then
             Dim ifufd As DialogResult = System.Windows.Forms.MessageBox.Show(My.Resources.TadStrings.msgVersionCurrent & extVer & vbCrLf & My.Resources.TadStrings.msgVersionNewest & nwVer & vbCrLf & vbCrLf & My.Resources.TadStrings.msgVersionIfUpdateOrNot, _
                                                                          My.Resources.TadStrings.msgConfirm, _
                                                                          MessageBoxButtons.YesNo, _

@@ -159,8 +159,8 @@ Partial Public Class MainForm
         OleMessageFilter.Register()
         wdObj.ScreenUpdating = False
         ' Screen updating is turned off only for the insert. Restoring it in Finally keeps Word's
-        ' window from staying frozen when the insert throws. The empty Catch discards the error,
-        ' so focus still returns to Word and the filter is revoked.
+        ' window from staying frozen when the insert throws. The Catch shows the error, then
+        ' focus still returns to Word and the filter is revoked.
         Try
             ' RefFormatSimplified is read at click time, choosing the simplified or detailed entry
             ' for the current mode.
@@ -170,6 +170,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -196,6 +197,7 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -221,6 +223,7 @@ Partial Public Class MainForm
                 InsertRefFormatDissertationDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -246,6 +249,7 @@ Partial Public Class MainForm
                 InsertRefFormatReportDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -271,6 +275,7 @@ Partial Public Class MainForm
                 InsertRefFormatPatentDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -296,6 +301,7 @@ Partial Public Class MainForm
                 InsertRefFormatStandardDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -321,6 +327,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographSubDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -346,6 +353,7 @@ Partial Public Class MainForm
                 InsertRefFormatJournalSubDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -371,6 +379,7 @@ Partial Public Class MainForm
                 InsertRefFormatNewspaperSubDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -396,6 +405,7 @@ Partial Public Class MainForm
                 InsertRefFormatElectronicResourceDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -421,6 +431,7 @@ Partial Public Class MainForm
                 InsertRefFormatOtherRefDetail()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             wdObj.ScreenUpdating = True
         End Try
@@ -673,6 +684,7 @@ Partial Public Class MainForm
         Try
             AppendHeading1Fields4Header(True)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)
@@ -691,6 +703,7 @@ Partial Public Class MainForm
         Try
             AppendHeadingSwitchFields4Header()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)
@@ -709,6 +722,7 @@ Partial Public Class MainForm
         Try
             AppendAppendixHead1Fields4Header(True)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)
@@ -728,6 +742,7 @@ Partial Public Class MainForm
         Try
             AppendAppendixHeadSwitchFields4Header()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)
@@ -748,6 +763,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)
@@ -767,6 +783,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageTotal()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         wdObj.ScreenUpdating = True
         ActivateWdObj2(wdObj)

@@ -72,11 +72,14 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
         ' Every Word call of this action sits between Register and Revoke, reactivating Word
-        ' included. Keep any new Word call inside that pair, as the other menu handlers do.
+        ' included; Revoke also runs when a call throws. Keep any new Word call inside that pair.
         Call OleMessageFilter.Register()
-        LockRange()
-        ActivateWdObj2(wdObj)
-        Call OleMessageFilter.Revoke()
+        Try
+            LockRange()
+            ActivateWdObj2(wdObj)
+        Finally
+            Call OleMessageFilter.Revoke()
+        End Try
     End Sub
 
     Private Sub tsmiUnlockRange_Click(sender As Object, e As System.EventArgs) Handles tsmiUnlockRange.Click
@@ -85,9 +88,12 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
         Call OleMessageFilter.Register()
-        UnlockRange()
-        ActivateWdObj2(wdObj)
-        Call OleMessageFilter.Revoke()
+        Try
+            UnlockRange()
+            ActivateWdObj2(wdObj)
+        Finally
+            Call OleMessageFilter.Revoke()
+        End Try
     End Sub
 
     Private Sub tsmiShowRange_Click(sender As Object, e As System.EventArgs) Handles tsmiShowRange.Click
@@ -96,9 +102,12 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
         Call OleMessageFilter.Register()
-        ShowRange()
-        ActivateWdObj2(wdObj)
-        Call OleMessageFilter.Revoke()
+        Try
+            ShowRange()
+            ActivateWdObj2(wdObj)
+        Finally
+            Call OleMessageFilter.Revoke()
+        End Try
     End Sub
 
     Private Sub tsmiInsertTOC_Click(sender As Object, e As System.EventArgs) Handles tsmiInsertTOC.Click
@@ -107,9 +116,12 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
         Call OleMessageFilter.Register()
-        InsertTOC()
-        ActivateWdObj2(wdObj)
-        Call OleMessageFilter.Revoke()
+        Try
+            InsertTOC()
+            ActivateWdObj2(wdObj)
+        Finally
+            Call OleMessageFilter.Revoke()
+        End Try
     End Sub
 
     Private Sub tsmiContents_DropDownOpening(sender As Object, e As System.EventArgs) Handles tsmiContents.DropDownOpening

@@ -453,6 +453,9 @@ Partial Public Class MainForm
             readResult = respReader.ReadToEnd
             star = readResult.IndexOf("TAD_Word_Ver")
             If star = -1 Then
+                respReader.Close()
+                respStr.Close()
+                resp.Close()
                 Return ""
             Else
                 star = readResult.IndexOf(">", star) + 1

@@ -238,6 +238,7 @@ Public Class SeparateFigCapForm
         Me.Close()
 
         Dim tblOfLayout As Word.Table
+        Dim layoutError As Exception = Nothing
         With MainForm
             '显示进度对话框
             '在第二段loop里分两段计算进度条总和
@@ -272,9 +273,10 @@ Public Class SeparateFigCapForm
 
                     MainForm.btnFigCaption.PerformClick()
                 Catch ex As Exception
+                    layoutError = ex
                 Finally
-                    ' In Finally, so Word repaints again even if the layout throws. Exceptions
-                    ' above are swallowed.
+                    ' In Finally, so Word repaints again even if the layout throws. An exception
+                    ' above is told to the user in place of the completion message.
                     .ScreenUpdating = True
                 End Try
             End With
@@ -285,7 +287,11 @@ Public Class SeparateFigCapForm
             .prgsForm.Close()
             .DisposeFormAndEmptySpace(.prgsForm)
             .Activate() '使主窗体获得焦点，即使它在多级窗体的情况下也被拉到最前
-            MessageBox.Show(My.Resources.TadStrings.msgSeparateFigCapComplete & "", My.Resources.TadStrings.msgInfo, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If layoutError Is Nothing Then
+                MessageBox.Show(My.Resources.TadStrings.msgSeparateFigCapComplete & "", My.Resources.TadStrings.msgInfo, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                MessageBox.Show(layoutError.Message, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
 
             .ActivateWdObj(.wdObj)
         End With

@@ -8,7 +8,7 @@ Module strTbl
             quickCapToolTip = "对选择的图片、表格或公式插入快速题注。"
             
         Else
-            quickCapToolTip = "对选择的图片、表格或公式插入快速题注。"
+            quickCapToolTip = "Inserts a quick caption for the selected picture, table or equation."
         End If
     End Sub
 End Module

@@ -69,6 +69,10 @@ Public Class FunctionMenuTests
         Assert.Equal(Word.WdLineStyle.wdLineStyleSingle, Ui.Run(Function() d.Range().Paragraphs(2).Format.Borders(Word.WdBorderType.wdBorderBottom).LineStyle))
         Click(f.tsmiTopLine)
         Assert.Equal(Word.WdLineStyle.wdLineStyleNone, Ui.Run(Function() d.Range().Paragraphs(2).Format.Borders(Word.WdBorderType.wdBorderTop).LineStyle))
+        ' With no document open there is no paragraph to copy, and the click ends quietly.
+        Ui.Run(Sub() f.wdObj.Documents.Cast(Of Word.Document)().ToList().ForEach(Sub(x) x.Close()))
+        Click(f.tsmiCopyPara)
+        NewDoc("")
     End Sub
 
     <Fact>

@@ -236,14 +236,15 @@ Public Class LicenceTests
     <Fact>
     Public Sub CheckForUpdatesDownloadsANewerVersionAndCallsAnEqualOneNewest()
         Dim updaterPath = Ui.Run(Function() f.updaterPath)
-        srv.Page("prod_tad/ch/updater/updater_99-word.exe", "updater 99")
-        For Each c In {("99", 2), (ExtVer(), 1)}
+        ' 2.10 is newer than this process's 2.9.3 by number, though not by text.
+        srv.Page("prod_tad/ch/updater/updater_2.10-word.exe", "updater 2.10")
+        For Each c In {("2.10", 2), (ExtVer(), 1)}
             srv.Page("prod_tad/ch/download.html", $"<p>newest: <span id=""TAD_Word_Ver"">{c.Item1}</span></p>")
             Ui.Run(Sub() f.BeginInvoke(New Action(Sub() f.tsmiCheckUpdate.PerformClick())))
             Assert.Equal(c.Item2, AnswerMessageBox(If(c.Item2 = 2, "Yes", Nothing)))
             If c.Item2 = 2 Then AnswerMessageBox() ' download finished
             Assert.Equal(c.Item2 = 2, Ui.Run(Function() f.updateAfterClose))
-            Assert.Equal(If(c.Item2 = 2, "updater 99", ""), If(File.Exists(updaterPath), File.ReadAllText(updaterPath), ""))
+            Assert.Equal(If(c.Item2 = 2, "updater 2.10", ""), If(File.Exists(updaterPath), File.ReadAllText(updaterPath), ""))
             Assert.Equal(0, Ui.CloseDialogs(Of UpdaterDownloadForm)())
             Ui.Run(Sub() f.updateAfterClose = False)
             File.Delete(updaterPath)

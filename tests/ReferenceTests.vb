@@ -155,7 +155,8 @@ Public Class ReferenceTests
     End Sub
 
     ''' <summary>Job 3 without RefListPara: endnote references after one another merge into "[1-3]"; the
-    ''' endnote separator and continuation separator are removed with the first endnote.</summary>
+    ''' endnote separator and continuation separator are removed with the first endnote; a comma between two
+    ''' references is outside both.</summary>
     <Fact>
     Public Sub EndnoteReferencesMergeIntoRange()
         Dim f = Ui.Main
@@ -174,9 +175,18 @@ Public Class ReferenceTests
                                  res.Add(f.wdObj.Selection.Paragraphs(1).Range.Text)
                              Next
                              f.wdObj.ActiveWindow.View.SplitSpecial = Word.WdSpecialPane.wdPaneNone
+                             ' A comma in the text between two separate references belongs to neither: a new one goes there.
+                             Dim doc2 = NewDoc(f, "|甲, 乙")
+                             f.RefListPara = False
+                             For Each after As String In {"甲", "乙", ","}
+                                 SetCursor(f, doc2.Range().Text.IndexOf(after) + 1)
+                                 f.btnEditRefs.PerformClick()
+                             Next
+                             f.RefListPara = True
+                             res.Add(Shown(doc2.Range()))
                              Return res.ToArray()
                          End Function)
-        Assert.Equal({"文字[1]" & vbCr, "文字[1,2]" & vbCr, "文字[1-3]" & vbCr, vbCr, vbCr}, got)
+        Assert.Equal({"文字[1]" & vbCr, "文字[1,2]" & vbCr, "文字[1-3]" & vbCr, vbCr, vbCr, "甲[1],[2] 乙[3]" & vbCr}, got)
     End Sub
 
     ''' <summary>Job 2, a recorded target whose whole text is deleted: 插入引用 inserts nothing.</summary>
@@ -294,7 +304,8 @@ Public Class ReferenceTests
                       "14,13,13,13,10,13,17,13,10,13,13"}, got)
     End Sub
 
-    ''' <summary>Job 6: with a type or carrier placeholder selected, the chosen label replaces it.</summary>
+    ''' <summary>Job 6: with a type or carrier placeholder selected, the chosen label replaces it; each placeholder
+    ''' is told as its own kind, in either language.</summary>
     <Fact>
     Public Sub LabelReplacesSelectedPlaceholder()
         Dim f = Ui.Main
@@ -302,15 +313,22 @@ Public Class ReferenceTests
                              Dim doc = NewDoc(f, "|")
                              If f.RefFormatSimplified Then f.tsmiRefFormat.PerformClick()
                              f.tsmiNewspaperSub.PerformClick()
+                             ' Which label menu the selected placeholder opens, also in the English version.
+                             Dim isLabel = Function(name As String) GetType(MainForm).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing).ToString()
+                             Dim labels As New List(Of String)
                              For Each pair In {Tuple.Create("文献类型标识", f.tsmiNewspaperTL), Tuple.Create("文献载体标识", f.tsmiOnlineTL)}
                                  For Each fd As Word.Field In doc.Range().Fields
                                      If fd.Code.Text.Trim.EndsWith(pair.Item1) Then doc.Range(fd.Code.Start - 1, fd.Result.End + 1).Select() : Exit For
                                  Next
+                                 f.enVersion = True
+                                 labels.Add(isLabel("IsRTLfieldSelected") & isLabel("IsMTLfieldSelected"))
+                                 f.enVersion = False
                                  pair.Item2.PerformClick()
                              Next
-                             Return Shown(doc.Range())
+                             Return {Shown(doc.Range()), String.Join(",", labels)}
                          End Function)
-        Assert.Contains("析出文献题名[N/OL].报纸题名", got)
+        Assert.Contains("析出文献题名[N/OL].报纸题名", got(0))
+        Assert.Equal("TrueFalse,FalseTrue", got(1))
     End Sub
 
     ''' <summary>Job 7: with navigation select on, a shift-move into another chapter selects from the old place
