@@ -2,7 +2,7 @@ Imports System.Text.RegularExpressions
 Imports Word = Microsoft.Office.Interop.Word
 
 ''' <summary>
-''' Issue 4: captions for pictures, tables and equations, their numbers, chapter numbering and the
+''' Captions for pictures, tables and equations, their numbers, chapter numbering and the
 ''' multi-figure layouts, each pressed as the drawer or the menu presses it.
 ''' </summary>
 Public Class CaptionTests

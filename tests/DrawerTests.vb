@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The drawer window, its photo frame and its menus (issue 9). Mouse and paint events are raised
+''' The drawer window, its photo frame and its menus. Mouse and paint events are raised
 ''' through the form's own On... methods, as Windows Forms raises them.
 ''' </summary>
 Public Class DrawerTests

@@ -2,7 +2,7 @@ Imports Microsoft.Office.Core
 Imports Word = Microsoft.Office.Interop.Word
 
 ''' <summary>
-''' The function menu's jobs (issue 6), each run from its menu item. Items behind the licence gate
+''' The function menu's jobs, each run from its menu item. Items behind the licence gate
 ''' are clicked as the enabled item is (Enabled set as a registered copy's drop-down would leave it).
 ''' </summary>
 Public Class FunctionMenuTests

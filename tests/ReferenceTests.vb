@@ -49,7 +49,7 @@ Public Class ReferenceTests
         f.wdObj.ActiveDocument.Range(p, p).Select()
     End Sub
 
-    ''' <summary>Job 1 and 2: a caption recorded and inserted shows "如图1所示" and follows renumbering.</summary>
+    ''' <summary>A caption recorded and inserted shows "如图1所示" and follows renumbering.</summary>
     <Fact>
     Public Sub CaptionReferenceFollowsRenumbering()
         Dim f = Ui.Main
@@ -70,7 +70,7 @@ Public Class ReferenceTests
         Assert.Equal({"见如图1所示" & vbCr, "见如图2所示" & vbCr}, got)
     End Sub
 
-    ''' <summary>Job 1, select and insert: the reference goes where the button was pressed once the target is clicked.</summary>
+    ''' <summary>Select and insert: the reference goes where the button was pressed once the target is clicked.</summary>
     <Fact>
     Public Sub SelectAndInsertPutsReferenceAtPressedPlace()
         Dim f = Ui.Main
@@ -89,7 +89,7 @@ Public Class ReferenceTests
         Assert.Equal({TadStrings.btnTextSelInsCR, "见如图1所示" & vbCr}, got)
     End Sub
 
-    ''' <summary>Job 2, list items: "[n]" superscript by REF to the item's number, following renumbering.</summary>
+    ''' <summary>List items: "[n]" superscript by REF to the item's number, following renumbering.</summary>
     <Fact>
     Public Sub ListItemReferenceFollowsRenumbering()
         Dim f = Ui.Main
@@ -154,7 +154,7 @@ Public Class ReferenceTests
                       "D[1]", "D[1,4]", "D[1,4,5]", "E[5][5]", "F[1,2]", "A[2-5,7]", "B[2,5,7]", "C[3,4,6]", "D[2,5,6]"}, got)
     End Sub
 
-    ''' <summary>Job 3 without RefListPara: endnote references after one another merge into "[1-3]"; the
+    ''' <summary>Without RefListPara: endnote references after one another merge into "[1-3]"; the
     ''' endnote separator and continuation separator are removed with the first endnote; a comma between two
     ''' references is outside both.</summary>
     <Fact>
@@ -189,7 +189,7 @@ Public Class ReferenceTests
         Assert.Equal({"文字[1]" & vbCr, "文字[1,2]" & vbCr, "文字[1-3]" & vbCr, vbCr, vbCr, "甲[1],[2] 乙[3]" & vbCr}, got)
     End Sub
 
-    ''' <summary>Job 2, a recorded target whose whole text is deleted: 插入引用 inserts nothing.</summary>
+    ''' <summary>A recorded target whose whole text is deleted: 插入引用 inserts nothing.</summary>
     <Fact>
     Public Sub DeletedTargetInsertsNothing()
         Dim f = Ui.Main
@@ -205,7 +205,7 @@ Public Class ReferenceTests
         Assert.Equal("见" & vbCr & vbCr, got)
     End Sub
 
-    ''' <summary>Job 3 with RefListPara: edit opens a second pane on the reference list; restore closes it.</summary>
+    ''' <summary>With RefListPara: edit opens a second pane on the reference list; restore closes it.</summary>
     <Fact>
     Public Sub EditRefsTogglesSecondPaneOnList()
         Dim f = Ui.Main
@@ -220,7 +220,7 @@ Public Class ReferenceTests
         Assert.Equal({TadStrings.btnTextRestore & "TrueTrue3", TadStrings.btnTextEditRefs & "FalseFalse"}, got)
     End Sub
 
-    ''' <summary>Job 4: the footnote takes the set numbering rule and style; the mark in the note is not superscript.</summary>
+    ''' <summary>The footnote takes the set numbering rule and style; the mark in the note is not superscript.</summary>
     <Fact>
     Public Sub FootnoteTakesSetNumbering()
         Dim f = Ui.Main
@@ -274,7 +274,7 @@ Public Class ReferenceTests
         Assert.Equal({"_TadCap", "_TadHea", "_TadItm", "_TadPag", "_TadTxt", "绪论绪论" & vbCr}, got)
     End Sub
 
-    ''' <summary>Job 5: each reference format, simplified and detailed, inserts its MACROBUTTON placeholders.</summary>
+    ''' <summary>Each reference format, simplified and detailed, inserts its MACROBUTTON placeholders.</summary>
     <Fact>
     Public Sub RefFormatsInsertPlaceholders()
         Dim f = Ui.Main
@@ -304,7 +304,7 @@ Public Class ReferenceTests
                       "14,13,13,13,10,13,17,13,10,13,13"}, got)
     End Sub
 
-    ''' <summary>Job 6: with a type or carrier placeholder selected, the chosen label replaces it; each placeholder
+    ''' <summary>With a type or carrier placeholder selected, the chosen label replaces it; each placeholder
     ''' is told as its own kind, in either language.</summary>
     <Fact>
     Public Sub LabelReplacesSelectedPlaceholder()
@@ -331,7 +331,7 @@ Public Class ReferenceTests
         Assert.Equal("TrueFalse,FalseTrue", got(1))
     End Sub
 
-    ''' <summary>Job 7: with navigation select on, a shift-move into another chapter selects from the old place
+    ''' <summary>With navigation select on, a shift-move into another chapter selects from the old place
     ''' to the end of the new place's chapter (the key state is what the keyboard hook would set).</summary>
     <Fact>
     Public Sub NavSelectSelectsToChapterEnd()

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>The settings dialog (issue 8), opened as the drawer's set-up button opens it.</summary>
+''' <summary>The settings dialog, opened as the drawer's set-up button opens it.</summary>
 Public Class SettingsTests
     Private Const Inst As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 

@@ -4,7 +4,7 @@ Imports Word = Microsoft.Office.Interop.Word
 Imports Strs = ThesesAssistDrawer_Word.My.Resources.TadStrings
 
 ''' <summary>
-''' Thesis templates and layouts (issue 7): create, save and open a template, update and regulate
+''' Thesis templates and layouts: create, save and open a template, update and regulate
 ''' layouts, each from its menu item; then the manual-number rules regulate rests on.
 ''' </summary>
 Public Class TemplateTests

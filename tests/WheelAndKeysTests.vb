@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Reflection
 
 ''' <summary>
-''' The key and mouse rules behind the global hooks (issue 10): which keys pop up the drawer, the
+''' The key and mouse rules behind the global hooks: which keys pop up the drawer, the
 ''' planet wheel opened at the cursor and the planet picked under it, and how the wheel draws. The
 ''' hooks themselves need Windows; these are the parts they call.
 ''' </summary>
