@@ -105,9 +105,8 @@ Partial Public Class MainForm
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
         If m.Msg = WM_HOTKEY Then
-            Dim hotKey As IntPtr = m.WParam
             ' Run the appropriate code based on which hotkey was pressed.
-            Select Case hotKey.ToString
+            Select Case m.WParam.ToString
                 Case "100"
                     btnQuickCaption.PerformClick()
                 Case "200"
@@ -177,10 +176,10 @@ Partial Public Class MainForm
                 Case WM_XBUTTONDOWN
                     hiword = lParam.mouseData >> 16
                     Select Case hiword
-                        Case 1
+                        Case XBUTTON1
                             prevKeyCode = 5
                             Exit Select
-                        Case 2
+                        Case XBUTTON2
                             prevKeyCode = 6
                             Exit Select
                     End Select
@@ -225,14 +224,14 @@ Partial Public Class MainForm
                 Case WM_XBUTTONUP
                     hiword = lParam.mouseData >> 16
                     Select Case hiword
-                        Case 1
+                        Case XBUTTON1
                             If prevKeyCode = 5 Then
                                 If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                                     ShowPlanetWheelIfKeyMatch(Keys.XButton1)
                                 End If
                             End If
                             Exit Select
-                        Case 2
+                        Case XBUTTON2
                             If prevKeyCode = 6 Then
                                 If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                                     ShowPlanetWheelIfKeyMatch(Keys.XButton2)
@@ -355,10 +354,10 @@ Partial Public Class MainForm
         Dim cls As New StringBuilder(256)
         hwnd = GetForegroundWindow()
         If GetClassName(hwnd, cls, 256) > 0 Then
-            Dim tempstring As String = cls.ToString()
-            If (tempstring = "Progman") OrElse _
-                (tempstring = "CabinetWClass") OrElse _
-                (tempstring = "WorkerW") Then
+            Dim className As String = cls.ToString()
+            If (className = "Progman") OrElse _
+                (className = "CabinetWClass") OrElse _
+                (className = "WorkerW") Then
                 Return True
             End If
         End If
@@ -392,7 +391,7 @@ Partial Public Class MainForm
         Dim ki(0) As INPUT
         ki(0).type = INPUT_KEYBOARD
         ki(0).ki.wVk = keyCode
-        ki(0).ki.dwFlags = 0
+        ki(0).ki.dwFlags = KEYEVENTF_KEYDOWN
 
         SendInput(1, ki, Marshal.SizeOf(GetType(INPUT)))
     End Sub
@@ -410,7 +409,7 @@ Partial Public Class MainForm
         Dim ki(1) As INPUT
         ki(0).type = INPUT_KEYBOARD
         ki(0).ki.wVk = keyCode
-        ki(0).ki.dwFlags = 0
+        ki(0).ki.dwFlags = KEYEVENTF_KEYDOWN
 
         ki(1).type = INPUT_KEYBOARD
         ki(1).ki.wVk = keyCode
