@@ -37,9 +37,9 @@ Partial Public Class MainForm
 
             DrawerStartPos = CType(.Element("DrawerStartPos").Value, Integer)
 
-            TrailingChar = CStr(.Element("TrailingChar").Value)
+            TrailingChar = .Element("TrailingChar").Value
 
-            TrailingChar4CapLbl = CStr(.Element("TrailingChar4CapLbl").Value)
+            TrailingChar4CapLbl = .Element("TrailingChar4CapLbl").Value
 
             FormatSettings = CType(.Element("FormatSettings").Value, Integer)
 
@@ -97,7 +97,7 @@ Partial Public Class MainForm
 
             FnSepIndent = CType(.Element("FnSepIndent").Value, Boolean)
 
-            NumberStyle = CStr(.Element("NumberStyle").Value)
+            NumberStyle = .Element("NumberStyle").Value
 
             NumberRule = CType(.Element("NumberRule").Value, Integer)
 
@@ -106,19 +106,19 @@ Partial Public Class MainForm
             FnSBU = CType(.Element("FnSBU").Value, Integer)
 
 
-            FigCapCRheadText = CStr(.Element("FigCapCRheadText").Value)
+            FigCapCRheadText = .Element("FigCapCRheadText").Value
 
-            FigCapCRendText = CStr(.Element("FigCapCRendText").Value)
-
-
-            TabCapCRheadText = CStr(.Element("TabCapCRheadText").Value)
-
-            TabCapCRendText = CStr(.Element("TabCapCRendText").Value)
+            FigCapCRendText = .Element("FigCapCRendText").Value
 
 
-            EquCapCRheadText = CStr(.Element("EquCapCRheadText").Value)
+            TabCapCRheadText = .Element("TabCapCRheadText").Value
 
-            EquCapCRendText = CStr(.Element("EquCapCRendText").Value)
+            TabCapCRendText = .Element("TabCapCRendText").Value
+
+
+            EquCapCRheadText = .Element("EquCapCRheadText").Value
+
+            EquCapCRendText = .Element("EquCapCRendText").Value
 
 
             PaperCheck = CType(.Element("PaperCheck").Value, Boolean)
@@ -143,10 +143,10 @@ Partial Public Class MainForm
             ' read in all four blocks.
             Dim elment = mruObj.mruXElem.Element("CapParsForFig0")
             CapParsForFig(0) = New CaptionParamsForFigAndTab With {
-                .lbl = CStr(elment.Element("lbl").Value),
+                .lbl = elment.Element("lbl").Value,
                 .pos = CType(CType(elment.Element("pos").Value, Integer), Word.WdCaptionPosition),
-                .fontName = CStr(elment.Element("fontName").Value),
-                .fontSize = CStr(elment.Element("fontSize").Value),
+                .fontName = elment.Element("fontName").Value,
+                .fontSize = elment.Element("fontSize").Value,
                 .fontBold = CType(elment.Element("fontBold").Value, Boolean),
                 .fontItalic = CType(elment.Element("fontItalic").Value, Boolean),
                 .chapterLevel = CType(elment.Element("chapterLevel").Value, Integer),
@@ -156,10 +156,10 @@ Partial Public Class MainForm
 
             elment = mruObj.mruXElem.Element("CapParsForFig1")
             CapParsForFig(1) = New CaptionParamsForFigAndTab With {
-                .lbl = CStr(elment.Element("lbl").Value),
+                .lbl = elment.Element("lbl").Value,
                 .pos = CType(CType(elment.Element("pos").Value, Integer), Word.WdCaptionPosition),
-                .fontName = CStr(elment.Element("fontName").Value),
-                .fontSize = CStr(elment.Element("fontSize").Value),
+                .fontName = elment.Element("fontName").Value,
+                .fontSize = elment.Element("fontSize").Value,
                 .fontBold = CType(elment.Element("fontBold").Value, Boolean),
                 .fontItalic = CType(elment.Element("fontItalic").Value, Boolean),
                 .chapterLevel = CType(elment.Element("chapterLevel").Value, Integer),
@@ -170,10 +170,10 @@ Partial Public Class MainForm
 
             elment = mruObj.mruXElem.Element("CapParsForTab0")
             CapParsForTab(0) = New CaptionParamsForFigAndTab With {
-                .lbl = CStr(elment.Element("lbl").Value),
+                .lbl = elment.Element("lbl").Value,
                 .pos = CType(CType(elment.Element("pos").Value, Integer), Word.WdCaptionPosition),
-                .fontName = CStr(elment.Element("fontName").Value),
-                .fontSize = CStr(elment.Element("fontSize").Value),
+                .fontName = elment.Element("fontName").Value,
+                .fontSize = elment.Element("fontSize").Value,
                 .fontBold = CType(elment.Element("fontBold").Value, Boolean),
                 .fontItalic = CType(elment.Element("fontItalic").Value, Boolean),
                 .chapterLevel = CType(elment.Element("chapterLevel").Value, Integer),
@@ -183,10 +183,10 @@ Partial Public Class MainForm
 
             elment = mruObj.mruXElem.Element("CapParsForTab1")
             CapParsForTab(1) = New CaptionParamsForFigAndTab With {
-                .lbl = CStr(elment.Element("lbl").Value),
+                .lbl = elment.Element("lbl").Value,
                 .pos = CType(CType(elment.Element("pos").Value, Integer), Word.WdCaptionPosition),
-                .fontName = CStr(elment.Element("fontName").Value),
-                .fontSize = CStr(elment.Element("fontSize").Value),
+                .fontName = elment.Element("fontName").Value,
+                .fontSize = elment.Element("fontSize").Value,
                 .fontBold = CType(elment.Element("fontBold").Value, Boolean),
                 .fontItalic = CType(elment.Element("fontItalic").Value, Boolean),
                 .chapterLevel = CType(elment.Element("chapterLevel").Value, Integer),
@@ -199,10 +199,10 @@ Partial Public Class MainForm
             ' The equation preset has the same fields as the figure and table presets plus
             ' leftModifier and rightModifier.
             CapParsForEqu = New CaptionParamsForEqu With {
-                .lbl = CStr(elment.Element("lbl").Value),
+                .lbl = elment.Element("lbl").Value,
                 .pos = CType(CType(elment.Element("pos").Value, Integer), Word.WdCaptionPosition),
-                .fontName = CStr(elment.Element("fontName").Value),
-                .fontSize = CStr(elment.Element("fontSize").Value),
+                .fontName = elment.Element("fontName").Value,
+                .fontSize = elment.Element("fontSize").Value,
                 .fontBold = CType(elment.Element("fontBold").Value, Boolean),
                 .fontItalic = CType(elment.Element("fontItalic").Value, Boolean),
                 .chapterLevel = CType(elment.Element("chapterLevel").Value, Integer),
@@ -234,15 +234,15 @@ Partial Public Class MainForm
 
             elment = mruObj.mruXElem.Element("SCKeysForBtns")
             SCKeysForBtns = New ShortCutKeysForBtns With {
-                .scQuickCap = CStr(elment.Element("SCQuickCap").Value),
-                .scFigCap = CStr(elment.Element("SCFigCap").Value),
-                .scTabCap = CStr(elment.Element("SCTabCap").Value),
-                .scEquCap = CStr(elment.Element("SCEquCap").Value),
-                .scRecordRef = CStr(elment.Element("SCRecordRef").Value),
-                .scInsertRef = CStr(elment.Element("SCInsertRef").Value),
-                .scEditRefs = CStr(elment.Element("SCEditRefs").Value),
-                .scRecordLoc = CStr(elment.Element("SCRecordLoc").Value),
-                .scInsertFootNote = CStr(elment.Element("SCReturnLoc").Value)
+                .scQuickCap = elment.Element("SCQuickCap").Value,
+                .scFigCap = elment.Element("SCFigCap").Value,
+                .scTabCap = elment.Element("SCTabCap").Value,
+                .scEquCap = elment.Element("SCEquCap").Value,
+                .scRecordRef = elment.Element("SCRecordRef").Value,
+                .scInsertRef = elment.Element("SCInsertRef").Value,
+                .scEditRefs = elment.Element("SCEditRefs").Value,
+                .scRecordLoc = elment.Element("SCRecordLoc").Value,
+                .scInsertFootNote = elment.Element("SCReturnLoc").Value
             }
 
             RSCount = CType(.Element("RSCount").Value, Integer)
@@ -275,13 +275,12 @@ Partial Public Class MainForm
     ''' name. No children gives an empty list.
     ''' </summary>
     Private Function GetRSHeadingNames() As List(Of String)
-        Dim oTmpList = New List(Of String)
+        Dim headingNames = New List(Of String)
         Dim item As XElement
-        Dim elements = mruObj.mruXElem.Element("RSHeadingNames")
-        For Each item In elements.Elements
-            oTmpList.Add(item.Value)
+        For Each item In mruObj.mruXElem.Element("RSHeadingNames").Elements
+            headingNames.Add(item.Value)
         Next
-        Return oTmpList
+        Return headingNames
     End Function
 
 
@@ -291,35 +290,32 @@ Partial Public Class MainForm
     ''' the read throws.
     ''' </summary>
     Private Function GetPlanetWheelSetups() As List(Of PlanetWheelSetup)
-        Dim oTmpList = New List(Of PlanetWheelSetup)
+        Dim wheelSetups = New List(Of PlanetWheelSetup)
         Dim ele As XElement
-        Dim elements = mruObj.mruXElem.Element("PlanetWheelSetups")
-        Dim oStruct As PlanetWheelSetup
-        Dim itms As XElement
+        Dim wheelSetup As PlanetWheelSetup
         Dim item As XElement
-        For Each ele In elements.Elements
-            oStruct = New PlanetWheelSetup()
-            oStruct.wheelTypeName = ele.Attribute("WheelTypeName").Value
-            oStruct.planetSize = CType(ele.Element("PlanetSize").Value, Integer)
-            oStruct.planetOrient = CType(ele.Element("PlanetOrient").Value, Integer)
-            oStruct.orbitSize = CType(ele.Element("OrbitSize").Value, Integer)
-            oStruct.planetColor = CType(ele.Element("PlanetColor").Value, Integer)
-            oStruct.orbitColor = CType(ele.Element("OrbitColor").Value, Integer)
-            oStruct.showLetter = CType(ele.Element("ShowLetter").Value, Boolean)
-            oStruct.showOrbit = CType(ele.Element("ShowOrbit").Value, Boolean)
-            oStruct.listSCkeys = New List(Of String())
-            itms = ele.Element("SCkeysList")
+        For Each ele In mruObj.mruXElem.Element("PlanetWheelSetups").Elements
+            wheelSetup = New PlanetWheelSetup()
+            wheelSetup.wheelTypeName = ele.Attribute("WheelTypeName").Value
+            wheelSetup.planetSize = CType(ele.Element("PlanetSize").Value, Integer)
+            wheelSetup.planetOrient = CType(ele.Element("PlanetOrient").Value, Integer)
+            wheelSetup.orbitSize = CType(ele.Element("OrbitSize").Value, Integer)
+            wheelSetup.planetColor = CType(ele.Element("PlanetColor").Value, Integer)
+            wheelSetup.orbitColor = CType(ele.Element("OrbitColor").Value, Integer)
+            wheelSetup.showLetter = CType(ele.Element("ShowLetter").Value, Boolean)
+            wheelSetup.showOrbit = CType(ele.Element("ShowOrbit").Value, Boolean)
+            wheelSetup.listSCkeys = New List(Of String())
             ' Only children named "Item" count; other children of SCkeysList are skipped. An empty
             ' SCkeysList gives an empty shortcut list.
-            For Each item In itms.Elements("Item")
+            For Each item In ele.Element("SCkeysList").Elements("Item")
                 ' Each entry is a three-string array in fixed order: command name, shortcut keys,
                 ' repeat setting. Readers of listSCkeys index by this position.
-                oStruct.listSCkeys.Add({item.Element("CommandName").Value, item.Element("CommandSCkeys").Value,
+                wheelSetup.listSCkeys.Add({item.Element("CommandName").Value, item.Element("CommandSCkeys").Value,
                     item.Element("CommandSCrepeat").Value})
             Next
-            oTmpList.Add(oStruct)
+            wheelSetups.Add(wheelSetup)
         Next
-        Return oTmpList
+        Return wheelSetups
     End Function
 
 End Class
