@@ -681,15 +681,15 @@ Partial Public Class MainForm
             Case "①, ②, ③, ..."
                 Return 18
             Case "1, 2, 3, ..."
-                Return 0
+                Return Word.WdNoteNumberStyle.wdNoteNumberStyleArabic
             Case "a, b, c, ..."
-                Return 4
+                Return Word.WdNoteNumberStyle.wdNoteNumberStyleLowercaseLetter
             Case "A, B, C, ..."
-                Return 3
+                Return Word.WdNoteNumberStyle.wdNoteNumberStyleUppercaseLetter
             Case "i, ii, iii, ..."
-                Return 2
+                Return Word.WdNoteNumberStyle.wdNoteNumberStyleLowercaseRoman
             Case "I, II, III, ..."
-                Return 1
+                Return Word.WdNoteNumberStyle.wdNoteNumberStyleUppercaseRoman
             Case Else
                 Return -1
         End Select

@@ -285,7 +285,6 @@ Partial Public Class MainForm
     Private Sub PasteAndAdjustFigSize()
         Dim figEndLoc As Integer
         Dim figStartLoc As Integer
-        Dim figureRange As Word.Range
         With wdObj.Selection
             ' The start is taken before Paste and the end after it. The range then spans just the
             ' pasted content, and only its inline shapes are resized. Floating shapes are
@@ -293,8 +292,7 @@ Partial Public Class MainForm
             figStartLoc = .Start
             .Paste()
             figEndLoc = .End
-            figureRange = wdObj.ActiveDocument.Range(figStartLoc, figEndLoc)
-            AdjustFigSize(figureRange)
+            AdjustFigSize(wdObj.ActiveDocument.Range(figStartLoc, figEndLoc))
         End With
     End Sub
 

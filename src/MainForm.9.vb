@@ -128,7 +128,7 @@ Partial Public Class MainForm
         Dim purchPeriod As Integer
         Dim fontSizeLit As String()
         Dim fontSizeVal As Single()
-        Dim xelemReg As XElement
+        Dim xelemPic As XElement
         Dim namWithAtt As XName
         Dim ns As XNamespace = XNamespace.Get("")
         namWithAtt = ns.GetName("Name")
@@ -230,9 +230,9 @@ Partial Public Class MainForm
         sizeBtnRecordLoc = btnRecordLoc.Size
         sizeBtnReturnLoc = btnInsertFootNote.Size
 
-        dicModifier.Add("Alt", 1)
-        dicModifier.Add("Ctrl", 2)
-        dicModifier.Add("Shift", 4)
+        dicModifier.Add("Alt", MOD_ALT)
+        dicModifier.Add("Ctrl", MOD_CONTROL)
+        dicModifier.Add("Shift", MOD_SHIFT)
 
         If enVersion Then
             fontSizeLit = {"5", "5.5", "6.5", "7.5", "8", "9", "10", "10.5", "11", "12", "14", "16", "18", "20", "22", "24", "26", "28", "36", "48", "72"}
@@ -262,8 +262,8 @@ Partial Public Class MainForm
                      Where xlmPLA.FirstAttribute.Value.Length > 0
                      Select xlmPLA
         ' Throws if no PicItem element has a non-empty first attribute.
-        xelemReg = xpPath.First
-        targePath = fileDir & xelemReg.@Name.ToString
+        xelemPic = xpPath.First
+        targePath = fileDir & xelemPic.@Name.ToString
     End Sub
 
 #End Region ' InitVars    
@@ -415,15 +415,15 @@ Partial Public Class MainForm
         ' Values 0 to 2 are keyboard modifiers and 3 is the middle button. Any value other than 0
         ' to 4 falls through to XButton2.
         Select Case ShowWheelKey
-            Case 0
+            Case ShowWheelKeyRange.Ctrl
                 Return Keys.ControlKey
-            Case 1
+            Case ShowWheelKeyRange.Shift
                 Return Keys.ShiftKey
-            Case 2
+            Case ShowWheelKeyRange.Alt
                 Return Keys.Menu
-            Case 3
+            Case ShowWheelKeyRange.Mid
                 Return Keys.MButton
-            Case 4
+            Case ShowWheelKeyRange.X1
                 Return Keys.XButton1
             Case Else
                 Return Keys.XButton2
@@ -450,10 +450,10 @@ Partial Public Class MainForm
         ' Virtual-key codes 37 to 40 are the arrow keys. Right and Down move forward, Left and Up
         ' move backward; any other key returns False so the caller can handle it.
         Select Case keyCode
-            Case 39, 40
+            Case Keys.Right, Keys.Down
                 SwitchPlanetWheelForward()
                 Return True
-            Case 37, 38
+            Case Keys.Left, Keys.Up
                 SwitchPlanetWheelBackward()
                 Return True
             Case Else
