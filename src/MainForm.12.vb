@@ -1200,11 +1200,11 @@ Partial Public Class MainForm
     ''' Nothing, since IsMatch throws on a null input.
     ''' </summary>
     Private Function GetRightModi4ChapNum() As String
-        Dim leftModiRE As New System.Text.RegularExpressions.Regex("^\s*章\s*$")
-        Dim leftModi As String = ThesisTemplateSetups(CurTemplateSetupID).heading1Style.rightModi
+        Dim rightModiRE As New System.Text.RegularExpressions.Regex("^\s*章\s*$")
+        Dim rightModi As String = ThesisTemplateSetups(CurTemplateSetupID).heading1Style.rightModi
 
-        If leftModiRE.IsMatch(leftModi) Then
-            Return leftModi
+        If rightModiRE.IsMatch(rightModi) Then
+            Return rightModi
         End If
 
         Return "章"
