@@ -199,16 +199,14 @@ Partial Public Class MainForm
             ' Example: with prevRng starting at 100 and the cursor at 250, the selection runs from
             ' 100 to the End of GetCurChapSecRng. Moving back to 40 instead selects from 40 to the
             ' End of the range GetChapSecRng4mRng returns for prevRng.
-            Dim p_start As Integer = prevRngStart
-            Dim c_start As Integer = curRngStart
             Dim rng4mNav_Start As Integer
             Dim rng4mNav_End As Integer
-            If c_start > p_start Then   '如果光标向前移动,需要扩大选择范围以包含所有受影响的标题
-                rng4mNav_Start = p_start
+            If curRngStart > prevRngStart Then   '如果光标向前移动,需要扩大选择范围以包含所有受影响的标题
+                rng4mNav_Start = prevRngStart
                 rng4mNav = GetCurChapSecRng()
                 rng4mNav_End = rng4mNav.End
             Else            '光标向后面移动,需要扩大选择范围以包含所有受影响的标题
-                rng4mNav_Start = c_start
+                rng4mNav_Start = curRngStart
                 rng4mNav = GetChapSecRng4mRng(prevRng)
                 rng4mNav_End = rng4mNav.End
             End If
