@@ -110,7 +110,7 @@ Partial Public Class MainForm
     ''' uses. A collapsed selection is refused, and the previous lock name stays unchanged.
     ''' </summary>
     Private Sub LockRange()
-        Dim ms As ULong = GetBmSerialNum() '获取独一无二的书签编号
+        Dim bmSerialNum As ULong = GetBmSerialNum() '获取独一无二的书签编号
         Dim wdSeltn = wdObj.Selection
 
         ' Start = End means nothing is selected, so the bookmark would cover no text.
@@ -123,7 +123,7 @@ Partial Public Class MainForm
 
         ' The leading underscore makes Word treat the bookmark as hidden. Two calls within the
         ' same tenth of a second produce the same name.
-        curBmLockRange = "_TadCon" & ms '产生一个独一无二的书签名
+        curBmLockRange = "_TadCon" & bmSerialNum '产生一个独一无二的书签名
 
         wdSeltn.Application.ActiveDocument.Bookmarks.Add(curBmLockRange, wdSeltn.Range)
 
