@@ -16,15 +16,13 @@ Partial Public Class MainForm
         Dim fdCurrent3_3sv As Word.Field
 
         With wdObj.Selection
-            Dim sdField1Text As String = strSvTxt
             Dim sdField1_0text As String
             Dim sdField1_1text As String
-            Dim sdField3_3svText As String = str3_3svTxt
             Dim sdField3_3text As String
             Dim sdField2_2text As String
 
             '--------------------insert a Heading 2 style seq field--------------------
-            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdField1Text, False)
+            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, strSvTxt, False)
             ' Codes are shown so that character moves walk through the field code rather than over
             ' its displayed result.
             fdCurrent.ShowCodes = True
@@ -45,7 +43,7 @@ Partial Public Class MainForm
             .MoveRight(Word.WdUnits.wdCharacter, 4)
 
             '------------------------------输入3-3级标题域----------------------------'
-            fdCurrent3_3sv = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdField3_3svText, False)
+            fdCurrent3_3sv = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, str3_3svTxt, False)
             fdCurrent3_3sv.ShowCodes = True
             .MoveLeft(Word.WdUnits.wdCharacter, 12)
 
@@ -73,37 +71,30 @@ Partial Public Class MainForm
         Const sdSwitch1_8svText As String = "PageRef "
         Const sdSwitch3_1svText As String = "Page"
         With wdObj.Selection
-            Dim sdSwitch1_5svText_0 As String = sdSwitch1_5svText
             Dim sdSwitch1_5text As String = curBmName
-            Dim sdSwitch1_7svText_0 As String
-            Dim sdSwitch1_8svText_0 As String
-            Dim sdSwitch3_1svText_0 As String
 
             '--------------insert Switch fields---------------------
-            Dim fdSwitch1_5sv As Word.Field = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdSwitch1_5svText_0, False)
+            Dim fdSwitch1_5sv As Word.Field = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdSwitch1_5svText, False)
             fdSwitch1_5sv.ShowCodes = True
             ' Same rule as the heading builders: each count matches the code text just inserted,
             ' so these strings and moves change together.
             .MoveLeft(Word.WdUnits.wdCharacter, 11)
 
-            sdSwitch1_7svText_0 = sdSwitch1_7svText
-            Dim fdSwitch1_7sv As Word.Field = .Fields.Add(.Range, , sdSwitch1_7svText_0, False)
+            Dim fdSwitch1_7sv As Word.Field = .Fields.Add(.Range, , sdSwitch1_7svText, False)
             fdSwitch1_7sv.ShowCodes = True
             .MoveRight(Word.WdUnits.wdCharacter, 7)
 
             ' Requires curBmName to name an existing bookmark; the page of that bookmark is the
             ' reference against which the current page's parity is compared to alternate the
             ' header text.
-            sdSwitch1_8svText_0 = sdSwitch1_8svText & sdSwitch1_5text
-            .Fields.Add(.Range, , sdSwitch1_8svText_0, False)
+            .Fields.Add(.Range, , sdSwitch1_8svText & sdSwitch1_5text, False)
             .MoveRight(Word.WdUnits.wdCharacter, 8)
 
-            fdSwitch1_7sv = .Fields.Add(.Range, , sdSwitch1_7svText_0, False)
+            fdSwitch1_7sv = .Fields.Add(.Range, , sdSwitch1_7svText, False)
             fdSwitch1_7sv.ShowCodes = True
             .MoveRight(Word.WdUnits.wdCharacter, 7)
 
-            sdSwitch3_1svText_0 = sdSwitch3_1svText
-            .Fields.Add(.Range, , sdSwitch3_1svText_0, False)
+            .Fields.Add(.Range, , sdSwitch3_1svText, False)
             .MoveRight(Word.WdUnits.wdCharacter, 7)
             '--------------------------------
             '1级标题域
@@ -121,13 +112,12 @@ Partial Public Class MainForm
         Dim fdCurrent As Word.Field
 
         With wdObj.Selection
-            Dim sdField1Text As String = strSvTxt
             Dim sdField1_0text As String
             Dim sdField1_1text As String
             Dim sdField3_1text As String
 
             '--------------------insert a Heading 1 style seq field--------------------
-            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdField1Text, False)
+            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, strSvTxt, False)
             fdCurrent.ShowCodes = True
             .MoveLeft(Word.WdUnits.wdCharacter, 13)
 
@@ -161,15 +151,13 @@ Partial Public Class MainForm
         Dim fdCurrent As Word.Field
         Dim fdCurrent3_3sv As Word.Field
         With wdObj.Selection
-            Dim sdField1Text As String = strSvTxt
             Dim sdField1_0text As String
             Dim sdField1_1text As String
-            Dim sdField3_3svText As String = str3_3svTxt
             Dim sdField3_3text As String
             Dim sdField2_2text As String
 
             '--------------------insert a Heading 2 style seq field--------------------
-            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdField1Text, False)
+            fdCurrent = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, strSvTxt, False)
             fdCurrent.ShowCodes = True
             .MoveLeft(Word.WdUnits.wdCharacter, 13)
 
@@ -183,7 +171,7 @@ Partial Public Class MainForm
             .MoveRight(Word.WdUnits.wdCharacter, 4)
 
             '------------------------------输入3-3级标题域----------------------------'
-            fdCurrent3_3sv = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdField3_3svText, False)
+            fdCurrent3_3sv = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, str3_3svTxt, False)
             fdCurrent3_3sv.ShowCodes = True
             .MoveLeft(Word.WdUnits.wdCharacter, 12)
 
@@ -209,32 +197,25 @@ Partial Public Class MainForm
         Const sdSwitch1_8svText As String = "PageRef "
         Const sdSwitch3_1svText As String = "Page"
         With wdObj.Selection
-            Dim sdSwitch1_5svText_0 As String = sdSwitch1_5svText
             Dim sdSwitch1_5text As String = curBmName
-            Dim sdSwitch1_7svText_0 As String
-            Dim sdSwitch1_8svText_0 As String
-            Dim sdSwitch3_1svText_0 As String
 
             '--------------insert Switch fields---------------------
-            Dim fdSwitch1_5sv As Word.Field = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdSwitch1_5svText_0, False)
+            Dim fdSwitch1_5sv As Word.Field = .Fields.Add(.Range, Word.WdFieldType.wdFieldEmpty, sdSwitch1_5svText, False)
             fdSwitch1_5sv.ShowCodes = True
             .MoveLeft(Word.WdUnits.wdCharacter, 11)
 
-            sdSwitch1_7svText_0 = sdSwitch1_7svText
-            Dim fdSwitch1_7sv As Word.Field = .Fields.Add(.Range, , sdSwitch1_7svText_0, False)
+            Dim fdSwitch1_7sv As Word.Field = .Fields.Add(.Range, , sdSwitch1_7svText, False)
             fdSwitch1_7sv.ShowCodes = True
             .MoveRight(Word.WdUnits.wdCharacter, 7)
 
-            sdSwitch1_8svText_0 = sdSwitch1_8svText & sdSwitch1_5text
-            .Fields.Add(.Range, , sdSwitch1_8svText_0, False)
+            .Fields.Add(.Range, , sdSwitch1_8svText & sdSwitch1_5text, False)
             .MoveRight(Word.WdUnits.wdCharacter, 8)
 
-            fdSwitch1_7sv = .Fields.Add(.Range, , sdSwitch1_7svText_0, False)
+            fdSwitch1_7sv = .Fields.Add(.Range, , sdSwitch1_7svText, False)
             fdSwitch1_7sv.ShowCodes = True
             .MoveRight(Word.WdUnits.wdCharacter, 7)
 
-            sdSwitch3_1svText_0 = sdSwitch3_1svText
-            .Fields.Add(.Range, , sdSwitch3_1svText_0, False)
+            .Fields.Add(.Range, , sdSwitch3_1svText, False)
             .MoveRight(Word.WdUnits.wdCharacter, 7)
             '--------------------------------
             '1级标题域
