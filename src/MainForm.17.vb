@@ -151,8 +151,8 @@ Partial Public Class MainForm
             ' cursor angle.
             orientAngle = CSng(PlanetWheelSetups(CurWheelSetupID).planetOrient * Math.PI / 180.0)
             For i = 0 To numPlanets - 1
-                lowerBound = CSng(orientAngle + anglePerSector * i - halfShadedAngle)
-                upperBound = CSng(orientAngle + anglePerSector * i + halfShadedAngle)
+                lowerBound = orientAngle + anglePerSector * i - halfShadedAngle
+                upperBound = orientAngle + anglePerSector * i + halfShadedAngle
                 ' A sector near 0 can have a lowerBound below 0 or an upperBound above 2Pi, so the
                 ' angle is also tried shifted by 2Pi both ways. With planetOrient 0, the cursor
                 ' angle 6.2 becomes 6.2 - 2Pi = -0.08 and lands in sector 0.
@@ -187,7 +187,7 @@ Partial Public Class MainForm
         ' the first match in the loop wins. For 4 planets the cap is Pi/4, or 45 degrees.
         Dim ans As Single = CSng(Math.PI / numPlanets)
         Dim halfFanAngle4planets As Single = ucPlanetWheel.HalfFanAngle
-        If halfFanAngle4planets > ans Then halfFanAngle4planets = CSng(ans)
+        If halfFanAngle4planets > ans Then halfFanAngle4planets = ans
         Return halfFanAngle4planets
     End Function
 
