@@ -176,7 +176,7 @@ Partial Public Class MainForm
     Private Function GetCurChapRngAfterSel() As Word.Range
         With wdObj.Selection
             Dim lvl As Word.WdOutlineLevel = Word.WdOutlineLevel.wdOutlineLevel1
-            Dim nEndIdx As Integer = .Paragraphs(1).Range.Start
+            Dim nBeginIdx As Integer = .Paragraphs(1).Range.Start
 
             Dim para As Word.Paragraph = .Paragraphs(1).Next
             Dim nxtLvl As Word.WdOutlineLevel
@@ -207,10 +207,10 @@ Partial Public Class MainForm
             Dim nEnd As Integer
             ' No later level-1 heading, so the range is given only a start position.
             If IsNothing(para) Then
-                GetCurChapRngAfterSel = wdObj.ActiveDocument.Range(nEndIdx)
+                GetCurChapRngAfterSel = wdObj.ActiveDocument.Range(nBeginIdx)
             Else
                 nEnd = para.Range.Start
-                GetCurChapRngAfterSel = wdObj.ActiveDocument.Range(nEndIdx, nEnd)
+                GetCurChapRngAfterSel = wdObj.ActiveDocument.Range(nBeginIdx, nEnd)
             End If
         End With
     End Function
@@ -281,7 +281,7 @@ Partial Public Class MainForm
             End If
 
             With wdObj.ActiveDocument
-                If lvl > 1 Then
+                If lvl > Word.WdOutlineLevel.wdOutlineLevel1 Then
                     Dim paraPre As Word.Paragraph = para.Previous
                     Dim rngPre As Word.Range = paraPre.Range
                     ' Walks back over empty paragraphs, each a lone paragraph mark, before the
@@ -365,7 +365,7 @@ Partial Public Class MainForm
             End If
 
             With wdObj.ActiveDocument
-                If lvl > 1 Then
+                If lvl > Word.WdOutlineLevel.wdOutlineLevel1 Then
                     Dim paraPre As Word.Paragraph = para.Previous
                     Dim rngPre As Word.Range = paraPre.Range
                     Do While rngPre.Characters.Count = 1
