@@ -17,43 +17,43 @@ Partial Public Class MainForm
         ' Each branch compares the opening item's DropDown object with another menu's drop-down. A
         ' branch runs only when they are the same instance; otherwise nothing is loaded.
         If tsmiRec.DropDown.Equals(tsmiMultiFigLayout.DropDown) Then '处理多图片父菜单
-            Dim threadOPWH As New Thread(AddressOf AddTsmisMFLSI)
+            Dim threadMultiFigLayout As New Thread(AddressOf AddTsmisMFLSI)
             ' A new thread does not take its UI culture from the thread that starts it. Without
             ' this the worker would load its menu texts from the system UI culture instead of the
             ' English resources.
-            If enVersion Then threadOPWH.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
-            threadOPWH.Start()
+            If enVersion Then threadMultiFigLayout.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            threadMultiFigLayout.Start()
             ' Join blocks the UI thread until the worker ends, so the drop-down is complete before
             ' it is shown. The worker must therefore never Invoke or BeginInvoke onto this form
             ' and wait for it, or both threads wait forever.
-            threadOPWH.Join() '等待线程结束
+            threadMultiFigLayout.Join() '等待线程结束
         ElseIf tsmiRec.DropDown.Equals(tsmiMakeSameDimension.DropDown) Then '处理保存图片尺寸父菜单
-            Dim threadO2cI As New Thread(AddressOf PreCheckMFLSI4tsmiMakeSameDimension)
-            If enVersion Then threadO2cI.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            Dim threadMakeSameDimension As New Thread(AddressOf PreCheckMFLSI4tsmiMakeSameDimension)
+            If enVersion Then threadMakeSameDimension.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
             ' This worker and the two paragraph and figure workers receive the opening item as
             ' their argument; the other three get none.
-            threadO2cI.Start(sender)
-            threadO2cI.Join() '等待线程结束
+            threadMakeSameDimension.Start(sender)
+            threadMakeSameDimension.Join() '等待线程结束
         ElseIf tsmiRec.DropDown.Equals(tsmiPara.DropDown) Then '处理段落父菜单
-            Dim thread2cpI As New Thread(AddressOf AddTsmisChapParI)
-            If enVersion Then thread2cpI.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
-            thread2cpI.Start(sender)
-            thread2cpI.Join() '等待线程结束
+            Dim threadPara As New Thread(AddressOf AddTsmisChapParI)
+            If enVersion Then threadPara.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            threadPara.Start(sender)
+            threadPara.Join() '等待线程结束
         ElseIf tsmiRec.DropDown.Equals(tsmiFig.DropDown) Then '处理图片父菜单
-            Dim thread2cpI As New Thread(AddressOf AddTsmisChapFigI)
-            If enVersion Then thread2cpI.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
-            thread2cpI.Start(sender)
-            thread2cpI.Join() '等待线程结束
+            Dim threadFig As New Thread(AddressOf AddTsmisChapFigI)
+            If enVersion Then threadFig.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            threadFig.Start(sender)
+            threadFig.Join() '等待线程结束
         ElseIf tsmiRec.DropDown.Equals(tsmiFields.DropDown) Then '处理域父菜单
-            Dim threadOPWH As New Thread(AddressOf AddTsmisFields)
-            If enVersion Then threadOPWH.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
-            threadOPWH.Start()
-            threadOPWH.Join() '等待线程结束
+            Dim threadFields As New Thread(AddressOf AddTsmisFields)
+            If enVersion Then threadFields.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            threadFields.Start()
+            threadFields.Join() '等待线程结束
         ElseIf tsmiRec.DropDown.Equals(tsmiContents.DropDown) Then '处理目录父菜单
-            Dim threadOPWH As New Thread(AddressOf AddTsmisTOC)
-            If enVersion Then threadOPWH.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
-            threadOPWH.Start()
-            threadOPWH.Join() '等待线程结束
+            Dim threadContents As New Thread(AddressOf AddTsmisTOC)
+            If enVersion Then threadContents.CurrentUICulture = New System.Globalization.CultureInfo("en-US")
+            threadContents.Start()
+            threadContents.Join() '等待线程结束
         End If
         Control.CheckForIllegalCrossThreadCalls = True
     End Sub
