@@ -541,10 +541,9 @@ Partial Public Class MainForm
             Exit Sub
         End Try
         With wdObj.Selection
-            Dim fldCount As Integer = .Fields.Count
             ' Locked fields keep their current result when fields are updated. An empty selection
             ' is skipped.
-            If fldCount <> 0 Then .Fields.Locked = True
+            If .Fields.Count <> 0 Then .Fields.Locked = True
         End With
         ActivateWdObj2(wdObj)
         OleMessageFilter.Revoke()

@@ -33,7 +33,6 @@ Partial Public Class MainForm
         ' returns, must call Revoke.
         OleMessageFilter.Register()
 
-        Dim iCount As Integer
         Try
             ' This depends on a Word macro with this name. If the run fails, the user is warned
             ' and the handler stops without unlocking anything, while still restoring Word and
@@ -47,10 +46,9 @@ Partial Public Class MainForm
         End Try
 
         With wdObj.Selection
-            iCount = .Fields.Count
             ' Under Option Strict Off any non-zero count is True. With no fields in the selection
             ' nothing happens and no message is shown.
-            If iCount Then .Fields.Locked = False
+            If .Fields.Count Then .Fields.Locked = False
         End With
 
         ActivateWdObj2(wdObj)

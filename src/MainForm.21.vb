@@ -226,11 +226,9 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
         OleMessageFilter.Register()
-        Dim curRange As Word.Range
         Try
             With wdObj.Selection
-                curRange = .Paragraphs.Item(1).Range
-                curRange.Copy()
+                .Paragraphs.Item(1).Range.Copy()
             End With
         Catch ex As Exception
 
