@@ -321,8 +321,8 @@ Partial Public Class MainForm
     ''' First run of recPrevRngStlThread: records the style of the selection the drawer pops up
     ''' over, as the later runs (RecordSelStl4DrawerPopUp) do.
     ''' </summary>
-    Private Sub ChkbtnRecStlClickedAndChangeStl(ByVal o As Object)
-        RecordSelStl4DrawerPopUp(CType(o, Word.Selection))
+    Private Sub ChkbtnRecStlClickedAndChangeStl(ByVal sel As Object)
+        RecordSelStl4DrawerPopUp(CType(sel, Word.Selection))
     End Sub
 #End Region
 
@@ -362,7 +362,7 @@ Partial Public Class MainForm
             Select Case wParam.ToInt32()
                 Case WM_KEYDOWN, WM_SYSKEYDOWN
                     isKeyDown = True
-                    If vkCode = 16 OrElse vkCode = 160 OrElse vkCode = 161 Then isShiftDown = True
+                    If vkCode = Keys.ShiftKey OrElse vkCode = Keys.LShiftKey OrElse vkCode = Keys.RShiftKey Then isShiftDown = True
                     ' SwitchWheelKey 1 and 2 switch the wheel with the arrow keys (0 and 2 with the mouse wheel).
                     If isHoldThere AndAlso isEditingSCkeys = False AndAlso (SwitchWheelKey = 1 OrElse SwitchWheelKey = 2) Then
                         If SwitchPlanetWheel(vkCode) Then Return -1 'inhibit the arrow key
@@ -375,7 +375,7 @@ Partial Public Class MainForm
 
                 Case WM_KEYUP, WM_SYSKEYUP
                     isKeyDown = False
-                    If vkCode = 16 OrElse vkCode = 160 OrElse vkCode = 161 Then isShiftDown = False
+                    If vkCode = Keys.ShiftKey OrElse vkCode = Keys.LShiftKey OrElse vkCode = Keys.RShiftKey Then isShiftDown = False
                     ' Only a key released right after its own press counts.
                     If prevKeyCode = vkCode Then
                         If PlanetWheelOn AndAlso cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
