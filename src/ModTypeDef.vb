@@ -138,40 +138,38 @@ Public Module ModTypeDef
             ByVal initVector As String, ByVal keySize As Integer) As String
             ' ASCII turns every non-ASCII character into '?', so different IV or salt strings can
             ' yield equal bytes. The IV must come to 16 bytes, or CreateEncryptor throws.
-            Dim intVecAscList As Byte() = ASCIIEncoding.ASCII.GetBytes(initVector)
-            Dim saltAscList As Byte() = ASCIIEncoding.ASCII.GetBytes(saltValue)
+            Dim initVectorBytes As Byte() = ASCIIEncoding.ASCII.GetBytes(initVector)
+            Dim saltValueBytes As Byte() = ASCIIEncoding.ASCII.GetBytes(saltValue)
             ' Convert our plaintext into a UTF-8 byte array.
-            Dim plaintTxtUTF8List As Byte() = Text.Encoding.UTF8.GetBytes(plainText)
+            Dim plainTextBytes As Byte() = Text.Encoding.UTF8.GetBytes(plainText)
 
             ' Rfc2898DeriveBytes is PBKDF2 with HMAC-SHA1, and it throws if the salt is shorter
             ' than 8 bytes. Decrypt must receive the same passphrase, salt, iteration count, IV
             ' and key size to get the text back.
-            Dim passwrd As New Rfc2898DeriveBytes(passPhrase, saltAscList, passwordIterations)
+            Dim passwrd As New Rfc2898DeriveBytes(passPhrase, saltValueBytes, passwordIterations)
             ' "/" divides as floating point and CInt rounds, so 256 gives 32 key bytes and 128
             ' gives 16. Rijndael accepts only 16, 24 or 32 bytes.
             Dim keyBytes As Byte() = passwrd.GetBytes(CInt(keySize / 8))
             Dim symmKey As New RijndaelManaged()
             ' We are using cipher block chaining (CBC) mode.
             symmKey.Mode = CipherMode.CBC
-            Dim encryptor As ICryptoTransform = symmKey.CreateEncryptor(keyBytes, intVecAscList)
+            Dim encryptor As ICryptoTransform = symmKey.CreateEncryptor(keyBytes, initVectorBytes)
             Dim memoryStream As New MemoryStream()
             Dim cryptoStream As New CryptoStream(memoryStream, encryptor, CryptoStreamMode.Write)
-            cryptoStream.Write(plaintTxtUTF8List, 0, plaintTxtUTF8List.Length)
+            cryptoStream.Write(plainTextBytes, 0, plainTextBytes.Length)
             ' This writes the last, padded block; without it ToArray would miss that block. With
             ' the default PKCS7 padding, the output is the next multiple of 16 above the input
             ' length, so 5 UTF-8 bytes give 16 and 16 bytes give 32.
             cryptoStream.FlushFinalBlock()
             ' Read the encrypted data from the memory stream
-            Dim cipherTextList() As Byte = memoryStream.ToArray()
+            Dim cipherTextBytes() As Byte = memoryStream.ToArray()
             ' Close objects
             memoryStream.Close()
             cryptoStream.Close()
             ' Convert bytes to a base64
-            Dim strBase64 As String = Convert.ToBase64String(cipherTextList)
             ' Base64 takes 4 characters for every 3 bytes, rounded up, so 16 cipher bytes become
             ' 24 characters and 32 become 44.
-            Dim cipherText As String = strBase64
-            Return cipherText
+            Return Convert.ToBase64String(cipherTextBytes)
         End Function
 
         ''' <summary>
@@ -199,33 +197,31 @@ Public Module ModTypeDef
             ByVal initVector As String, ByVal keySize As Integer) As String
             ' Convert strings defining encryption key characteristics into byte arrays.
             ' Let us assume that strings only contain ASCII codes.
-            Dim intVecAscList As Byte() = ASCIIEncoding.ASCII.GetBytes(initVector)
+            Dim initVectorBytes As Byte() = ASCIIEncoding.ASCII.GetBytes(initVector)
             ' FromBase64String below throws FormatException on text that is not base64. With a
             ' wrong IV only the first decrypted block differs. A wrong key normally fails the
             ' padding check with a CryptographicException.
-            Dim saltAscList As Byte() = ASCIIEncoding.ASCII.GetBytes(saltValue)
+            Dim saltValueBytes As Byte() = ASCIIEncoding.ASCII.GetBytes(saltValue)
             ' Convert our ciphertext into a byte array.
             Dim cipherTextBytes As Byte() = Convert.FromBase64String(cipherText)
-            Dim passwrd As New Rfc2898DeriveBytes(passPhrase, saltAscList, passwordIterations)
+            Dim passwrd As New Rfc2898DeriveBytes(passPhrase, saltValueBytes, passwordIterations)
             Dim keyBytes As Byte() = passwrd.GetBytes(CInt(keySize / 8))
             Dim symmKey As New RijndaelManaged()
             ' We are using cipher block chaining (CBC) mode. 
             symmKey.Mode = CipherMode.CBC
-            Dim decryptor As ICryptoTransform = symmKey.CreateDecryptor(keyBytes, intVecAscList)
+            Dim decryptor As ICryptoTransform = symmKey.CreateDecryptor(keyBytes, initVectorBytes)
             Dim memoryStream As New MemoryStream(cipherTextBytes)
             Dim cryptoStream As New CryptoStream(memoryStream, decryptor, CryptoStreamMode.Read)
             ' Plaintext is never longer than ciphertext, so a buffer of the ciphertext's size is enough.
-            Dim decryptedPlainTextList As Byte() = New [Byte](cipherTextBytes.Length) {}
+            Dim plainTextBytes As Byte() = New [Byte](cipherTextBytes.Length) {}
             ' New Byte(n) has n+1 elements, so 32 cipher bytes give a 33-byte buffer. Padding
             ' removes at least one byte, leaving at most 31 read. Only decryptedCount bytes are
             ' decoded, so the unused zeros never reach the string.
-            Dim decryptedCount As Integer = cryptoStream.Read(decryptedPlainTextList, 0, decryptedPlainTextList.Length)
+            Dim decryptedCount As Integer = cryptoStream.Read(plainTextBytes, 0, plainTextBytes.Length)
             memoryStream.Close()
             cryptoStream.Close()
             ' Return decrypted string.
-            Dim decryptedPlainText As String = Text.Encoding.UTF8.GetString(decryptedPlainTextList, 0, decryptedCount)
-            Dim plainText As String = decryptedPlainText
-            Return plainText
+            Return Text.Encoding.UTF8.GetString(plainTextBytes, 0, decryptedCount)
         End Function
 
     End Class
