@@ -400,8 +400,8 @@ Partial Public Class SetUpForm
 
             ' Each element is converted to String. An element that cannot be converted throws
             ' here.
-            For Each strKey As String In .ArrFontNames
-                res(i) = strKey
+            For Each fontName As String In .ArrFontNames
+                res(i) = fontName
                 i += 1
             Next
 
