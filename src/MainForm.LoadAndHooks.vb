@@ -140,7 +140,7 @@ Partial Public Class MainForm
     '*************************** ScalePicFast ************************************************
     '-----------------------------------------------------------------------------------
     '-----------------------------------------------------------------------------------
-    '********************** ScrollDocByLarge and ScrollDocVerm ********************************
+    '********************** ScrollDocByLarge and ScrollDocByPage ********************************
     '-----------------------------------------------------------------------------------
 
     Private Function MouseProc(ByVal nCode As Integer, ByVal wParam As Integer, _
@@ -163,24 +163,24 @@ Partial Public Class MainForm
                     End If
                     TadShowTlpSCkeys()
                     If IsKeyDown4ShowWheel() OrElse IsKeyDown4PopUpDrawer() Then
-                        prevKeyCode = 1
+                        prevKeyCode = Keys.LButton
                     End If
                     Exit Select
                 Case WM_RBUTTONDOWN
-                    prevKeyCode = 2
+                    prevKeyCode = Keys.RButton
                     Exit Select
                 Case WM_MBUTTONDOWN
-                    prevKeyCode = 4
+                    prevKeyCode = Keys.MButton
 
                     Exit Select
                 Case WM_XBUTTONDOWN
                     hiword = lParam.mouseData >> 16
                     Select Case hiword
                         Case XBUTTON1
-                            prevKeyCode = 5
+                            prevKeyCode = Keys.XButton1
                             Exit Select
                         Case XBUTTON2
-                            prevKeyCode = 6
+                            prevKeyCode = Keys.XButton2
                             Exit Select
                     End Select
                     Exit Select
@@ -215,7 +215,7 @@ Partial Public Class MainForm
                     If PopUpDrawer AndAlso IsKeyDown4PopUpDrawer() Then
                         If PopUpFuncMenu Then timerExecuteRecentCmd.Start() Else timerExecuteRecentMainFuncCmd.Start()
                     End If
-                    If prevKeyCode = 4 Then
+                    If prevKeyCode = Keys.MButton Then
                         If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                             ShowPlanetWheelIfKeyMatch(Keys.MButton)
                         End If
@@ -225,14 +225,14 @@ Partial Public Class MainForm
                     hiword = lParam.mouseData >> 16
                     Select Case hiword
                         Case XBUTTON1
-                            If prevKeyCode = 5 Then
+                            If prevKeyCode = Keys.XButton1 Then
                                 If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                                     ShowPlanetWheelIfKeyMatch(Keys.XButton1)
                                 End If
                             End If
                             Exit Select
                         Case XBUTTON2
-                            If prevKeyCode = 6 Then
+                            If prevKeyCode = Keys.XButton2 Then
                                 If cmsFunctions.Visible = False AndAlso isDrawerPopUp = False Then
                                     ShowPlanetWheelIfKeyMatch(Keys.XButton2)
                                 End If
@@ -273,7 +273,7 @@ Partial Public Class MainForm
                     Exit Select
 
                 Case WM_MOUSEWHEEL, WM_MOUSEHWHEEL
-                    prevKeyCode = 4
+                    prevKeyCode = Keys.MButton
                     'mouse button state show or hide.
                     If isHoldThere AndAlso isEditingSCkeys = False Then
                         If SwitchWheelKey = 0 OrElse SwitchWheelKey = 2 Then

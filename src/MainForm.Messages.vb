@@ -182,11 +182,11 @@ Partial Public Class MainForm
 
         ' Left, right and generic codes are folded into one Keys value, so either side of the
         ' keyboard matches the setting.
-        If Me.prevKeyCode = 162 OrElse Me.prevKeyCode = 163 OrElse Me.prevKeyCode = 17 Then 'left or right ctrl
+        If Me.prevKeyCode = Keys.LControlKey OrElse Me.prevKeyCode = Keys.RControlKey OrElse Me.prevKeyCode = Keys.ControlKey Then 'left or right ctrl
             curKey = Keys.ControlKey
-        ElseIf Me.prevKeyCode = 160 OrElse Me.prevKeyCode = 161 OrElse Me.prevKeyCode = 16 Then
+        ElseIf Me.prevKeyCode = Keys.LShiftKey OrElse Me.prevKeyCode = Keys.RShiftKey OrElse Me.prevKeyCode = Keys.ShiftKey Then
             curKey = Keys.ShiftKey
-        ElseIf Me.prevKeyCode = 164 OrElse Me.prevKeyCode = 165 OrElse Me.prevKeyCode = 18 Then 'left or right alt
+        ElseIf Me.prevKeyCode = Keys.LMenu OrElse Me.prevKeyCode = Keys.RMenu OrElse Me.prevKeyCode = Keys.Menu Then 'left or right alt
             curKey = Keys.Menu
         Else
             ' Any other code is passed through unchanged and cannot match the three modifier cases
@@ -221,11 +221,11 @@ Partial Public Class MainForm
     Private Function IsModiKeyDown4PopUpDrawer() As Boolean
         Dim curKey As Keys
 
-        If Me.prevKeyCode = 162 OrElse Me.prevKeyCode = 163 OrElse Me.prevKeyCode = 17 Then 'left or right ctrl
+        If Me.prevKeyCode = Keys.LControlKey OrElse Me.prevKeyCode = Keys.RControlKey OrElse Me.prevKeyCode = Keys.ControlKey Then 'left or right ctrl
             curKey = Keys.ControlKey
-        ElseIf Me.prevKeyCode = 160 OrElse Me.prevKeyCode = 161 OrElse Me.prevKeyCode = 16 Then
+        ElseIf Me.prevKeyCode = Keys.LShiftKey OrElse Me.prevKeyCode = Keys.RShiftKey OrElse Me.prevKeyCode = Keys.ShiftKey Then
             curKey = Keys.ShiftKey
-        ElseIf Me.prevKeyCode = 164 OrElse Me.prevKeyCode = 165 OrElse Me.prevKeyCode = 18 Then 'left or right alt
+        ElseIf Me.prevKeyCode = Keys.LMenu OrElse Me.prevKeyCode = Keys.RMenu OrElse Me.prevKeyCode = Keys.Menu Then 'left or right alt
             curKey = Keys.Menu
         Else
             curKey = CType(Me.prevKeyCode, Keys)
@@ -294,7 +294,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function IsPrevKeyCodeRecordedByMouse()
         Select Case Me.prevKeyCode
-            Case 1, 4, 5, 6
+            Case Keys.LButton, Keys.MButton, Keys.XButton1, Keys.XButton2
                 Return True
             Case Else
                 Return False
