@@ -378,7 +378,7 @@ Partial Public Class MainForm
     ''' </summary>
     Const SPIF_SENDWININICHANGE As Integer = 2
 
-    '**************************LastInputQuestionDeath Windows APIs*********************************
+    '**************************SetForegroundWindow Windows APIs*********************************
     Private Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (hwnd As IntPtr, nIndex As Integer) As Long
     Private Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (hwnd As IntPtr, lpClassName As System.Text.StringBuilder, nMaxCount As Integer) As Integer
     Private Declare Function AllowSetForegroundWindow Lib "user32" Alias "AllowSetForegroundWindow" (dwProcessId As Integer) As Boolean
@@ -404,7 +404,7 @@ Partial Public Class MainForm
     ''' or the two threads keep sharing focus and key state.
     ''' </summary>
     Private Declare Function AttachThreadInput Lib "user32" Alias "AttachThreadInput" (idAttach As Integer, idAttachTo As Integer, fAttach As Boolean) As Integer
-    '**************************LastInputQuestionDeath Windows APIs END*********************************
+    '**************************SetForegroundWindow Windows APIs END*********************************
 
     Private Const MOUSEEVENTF_MOVE As Integer = &H1   '  mouse move  
     Private Const MOUSEEVENTF_LEFTDOWN As Integer = &H2  ' left button down 
