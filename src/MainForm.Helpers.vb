@@ -375,18 +375,14 @@ Partial Public Class MainForm
     End Sub
 
     Private Function GetRegStrsList() As List(Of String())
-        Dim headingStyle As ModTypeDef.ThesisHeadingStyle
         Dim headingStyles() As ModTypeDef.ThesisHeadingStyle
-        Dim regStrs() As String
         Dim regStrsList As New List(Of String())
         Dim templateSetup As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
         headingStyles = New ModTypeDef.ThesisHeadingStyle() {templateSetup.heading1Style, templateSetup.heading2Style, templateSetup.heading3Style,
                                                            templateSetup.heading4Style, templateSetup.heading5Style, templateSetup.heading6Style,
                                                            templateSetup.heading7Style, templateSetup.heading8Style, templateSetup.heading9Style}
         For i As Integer = 0 To 8
-            headingStyle = headingStyles(i)
-            regStrs = GetRegStrs(headingStyle)
-            regStrsList.Add(regStrs)
+            regStrsList.Add(GetRegStrs(headingStyles(i)))
         Next
         Return regStrsList
     End Function
