@@ -487,13 +487,13 @@ Partial Public Class MainForm
         Return 0
     End Function
 
-    Private Function EraseManualNumOfRefsListSuccess(ByRef rng As Word.Range, ByRef regStrsList2 As List(Of String())) As Boolean
+    Private Function EraseManualNumOfRefsListSuccess(ByRef rng As Word.Range, ByRef refsRegStrsList As List(Of String())) As Boolean
         ' A paragraph with automatic list numbering is tested on its list string, but the erase
         ' still runs on the paragraph text.
         Dim listStr As String = rng.ListFormat.ListString
         Dim regStrs() As String
         If listStr <> "" Then
-            regStrs = regStrsList2(0)
+            regStrs = refsRegStrsList(0)
             For Each regStr As String In regStrs
                 If IsRegMatch(listStr, regStr) Then
                     EraseManualNum(rng, regStr)
@@ -501,7 +501,7 @@ Partial Public Class MainForm
                 End If
             Next
         Else
-            regStrs = regStrsList2(0)
+            regStrs = refsRegStrsList(0)
             For Each regStr As String In regStrs
                 If IsRegMatch(rng, regStr) Then
                     EraseManualNum2(rng, regStr)
@@ -512,18 +512,18 @@ Partial Public Class MainForm
         Return False
     End Function
 
-    Private Sub EraseManualNumOfRefsList(ByRef rng As Word.Range, ByRef regStrsList2 As List(Of String()))
+    Private Sub EraseManualNumOfRefsList(ByRef rng As Word.Range, ByRef refsRegStrsList As List(Of String()))
         Dim listStr As String = rng.ListFormat.ListString
         Dim regStrs() As String
         If listStr <> "" Then
-            regStrs = regStrsList2(0)
+            regStrs = refsRegStrsList(0)
             For Each regStr As String In regStrs
                 If IsRegMatch(listStr, regStr) Then
                     EraseManualNum(rng, regStr)
                 End If
             Next
         Else
-            regStrs = regStrsList2(0)
+            regStrs = refsRegStrsList(0)
             For Each regStr As String In regStrs
                 If IsRegMatch(rng, regStr) Then
                     EraseManualNum2(rng, regStr)
