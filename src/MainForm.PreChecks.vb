@@ -397,11 +397,11 @@ Partial Public Class MainForm
             ' Only the user heading style at the configured chapter level enables the item. The
             ' built-in heading name is tested first, so it disables the item even if both names
             ' are equal.
-            Dim i As Integer = CapParsForFig(CapParsForFigCur).chapterLevel
-            If stl.NameLocal.Equals(snHeading(i)) Then
+            Dim chapterLevel As Integer = CapParsForFig(CapParsForFigCur).chapterLevel
+            If stl.NameLocal.Equals(snHeading(chapterLevel)) Then
                 ifStyleHead = False
             Else
-                If stl.NameLocal.Equals(snHeadingUser(i)) Then
+                If stl.NameLocal.Equals(snHeadingUser(chapterLevel)) Then
                     ifStyleHead = True
                 Else
                     ifStyleHead = False
