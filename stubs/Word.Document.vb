@@ -119,7 +119,6 @@ Namespace Microsoft.Office.Interop.Word
         End Function
 
         Friend Sub Load(lines As IEnumerable(Of String))
-            Dim r As Range = Range()
             For Each line As String In lines
                 Dim bar As Integer = line.IndexOf("|"c)
                 Dim styleName As String = If(bar < 0, StyleNormal.NameLocal, line.Substring(0, bar))

@@ -700,7 +700,7 @@ Namespace Microsoft.Office.Interop.Word
         End Property
         Public Property VerticalAlignment As WdCellVerticalAlignment
             Get
-                Return CType(If(tbl.VAlign.ContainsKey(Key), tbl.VAlign(Key), 0), WdCellVerticalAlignment)
+                Return CType(If(tbl.VAlign.ContainsKey(Key), tbl.VAlign(Key), WdCellVerticalAlignment.wdCellAlignVerticalTop), WdCellVerticalAlignment)
             End Get
             Set(value As WdCellVerticalAlignment)
                 tbl.VAlign(Key) = value

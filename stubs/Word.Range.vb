@@ -582,12 +582,12 @@ Namespace Microsoft.Office.Interop.Word
         End Function
         Public Function Previous(Optional ByRef Count As Object = Nothing) As Paragraph
             Dim n As Integer = If(Count Is Nothing, 1, CInt(Count))
-            Dim st As Integer = rng.S
+            Dim start As Integer = rng.S
             For i As Integer = 1 To n
-                If st = 0 Then Return Nothing
-                st = rng.St.ParaStart(st - 1)
+                If start = 0 Then Return Nothing
+                start = rng.St.ParaStart(start - 1)
             Next
-            Return New Paragraph(rng.St, rng.St.ParaEnd(st))
+            Return New Paragraph(rng.St, rng.St.ParaEnd(start))
         End Function
     End Class
 

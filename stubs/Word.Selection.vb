@@ -233,7 +233,7 @@ Namespace Microsoft.Office.Interop.Word
                 While i < len - 1 AndAlso hidden(i)
                     i += 1
                 End While
-                Return If(i < len - 1 OrElse (i = len - 1 AndAlso False), i + 1, p)
+                Return If(i < len - 1, i + 1, p)
             Else
                 Dim i As Integer = p - 1
                 While i >= 0 AndAlso hidden(i)

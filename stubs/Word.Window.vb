@@ -27,31 +27,31 @@ Namespace Microsoft.Office.Interop.Word
             AddHandler Activated, Sub() app.WindowActiveChanged(True)
             AddHandler Deactivate, Sub() app.WindowActiveChanged(False)
             Dim t As New Timer With {.Interval = 300, .Enabled = True}
-            AddHandler t.Tick, Sub() Refresh2()
-            Refresh2()
+            AddHandler t.Tick, Sub() ShowChanges()
+            ShowChanges()
         End Sub
 
         ''' <summary>Document text as lines: paragraph marks become line breaks.</summary>
-        Private Shared Function Shown(s As String) As String
+        Private Shared Function ShownText(s As String) As String
             Return s.Replace(vbCr, vbCrLf).Replace(ChrW(7), vbCrLf)
         End Function
 
         ''' <summary>Shows what the program changed: the text and the selection, when they differ from what
         ''' the window last showed.</summary>
-        Private Sub Refresh2()
+        Private Sub ShowChanges()
             Dim doc As Document = app.ActiveDoc
             If doc Is Nothing Then Return
             Text = doc.Name & " - Word"
             Dim st As Story = doc.MainStory
-            Dim t As String = Shown(st.Text(0, st.Length))
+            Dim t As String = ShownText(st.Text(0, st.Length))
             Dim sel As Selection = doc.Window.Selection
             Dim selNow As String = If(sel.Story Is st, sel.Start & "," & sel.End, "")
             If t = lastText AndAlso selNow = lastSel AndAlso doc.ScrollLine = lastScroll Then Return
             syncing = True
             If box.Text <> t Then box.Text = t
             If selNow <> "" Then
-                Dim s As Integer = Shown(st.Text(0, sel.Start)).Length
-                box.Select(s, Shown(st.Text(sel.Start, sel.End)).Length)
+                Dim s As Integer = ShownText(st.Text(0, sel.Start)).Length
+                box.Select(s, ShownText(st.Text(sel.Start, sel.End)).Length)
             End If
             If doc.ScrollLine <> lastScroll Then
                 ' Scrolled by the program (Window.LargeScroll, PageScroll): the box shows that line,
@@ -99,7 +99,7 @@ Namespace Microsoft.Office.Interop.Word
             st.Insert(p, newT.Substring(a, newT.Length - b - a).Replace(vbCrLf, vbCr).Replace(vbLf, vbCr))
             BoxSelected()
             lastText = Nothing
-            Refresh2()
+            ShowChanges()
         End Sub
 
         Private Sub OpenFile(sender As Object, e As EventArgs)
